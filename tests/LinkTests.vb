@@ -1,0 +1,66 @@
+''' <summary>The frame rules of the serial link, with the test as the device on the line.</summary>
+Public Class LinkTests
+    Private Shared Sub Wire(ByVal Line As StandIn, ByVal ParamArray Bytes() As Byte)
+        Line.Device.Write(Bytes, 0, Bytes.Length)
+        Line.Device.Flush()
+        UI.Pause(20)
+        WindowsApplication1.ReceiveALDL()
+    End Sub
+
+    <Fact>
+    Public Sub CheckSumMakesTheFrameSumToZero()
+        Dim Frame() As Byte = {&HF4, &H58, &H2, &HFF, &H80, 0, &H99}
+        WindowsApplication1.ALDLCheckSumTx(Frame)
+        Assert.Equal(&H33, Frame(5))
+        Assert.Equal(&H99, Frame(6))
+    End Sub
+
+    <Fact>
+    Public Sub FramesAreAssembledAcrossReadsAndABadSumIsNotDelivered()
+        Using Line As New StandIn(Nothing)
+            UI.Run(Sub()
+                       Dim Main = UI.NewMainWindow()
+                       WindowsApplication1.My.MySettings.Default.ECMComPort = Line.Folder & "/prog"
+                       Assert.True(Main.OpenECMPort(False))
+                       WindowsApplication1.RxFrameReady = False
+                       Wire(Line, &HF4, &H58)
+                       Assert.False(WindowsApplication1.RxFrameReady)
+                       Wire(Line, &H2, &H12, &H34, &H6C)
+                       Assert.True(WindowsApplication1.RxFrameReady)
+                       Assert.Equal(New Byte() {&HF4, &H58, &H2, &H12, &H34, &H6C}, WindowsApplication1.RxFrame.Take(6).ToArray())
+                       WindowsApplication1.RxFrameReady = False
+                       Wire(Line, &HF4, &H56, &H8, &HAF)
+                       Assert.True(WindowsApplication1.CSError)
+                       Assert.False(WindowsApplication1.RxFrameReady)
+                   End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheEchoOfTheSentFrameIsDropped()
+        Using Line As New StandIn(Nothing)
+            UI.Run(Sub()
+                       Dim Main = UI.NewMainWindow()
+                       Dim Settings = WindowsApplication1.My.MySettings.Default
+                       Settings.ECMComPort = Line.Folder & "/prog"
+                       Main.OpenECMPort(False)
+                       Dim Sent As Boolean
+                       Dim Request() As Byte = {&HF4, &H56, &H8, &HAE}
+                       ' IgnoreEcho drops as many bytes as were sent, whatever they are.
+                       WindowsApplication1.ALDLTxFrame(Request, Sent)
+                       Assert.True(Sent, "sent")
+                       Wire(Line, &HF4, &H56, &H8, &HAE)
+                       Assert.False(WindowsApplication1.RxFrameReady, "echo")
+                       Wire(Line, &HF4, &H56, &H9, &HAD)
+                       Assert.True(WindowsApplication1.RxFrameReady, "answer")
+                       ' AutoEcho drops them only while they match, so an interface without echo still delivers.
+                       Settings.IgnoreEcho = False
+                       Settings.AutoEcho = True
+                       WindowsApplication1.ALDLTxFrame(Request, Sent)
+                       Wire(Line, &HF4, &H56, &H9, &HAD)
+                       Assert.True(WindowsApplication1.RxFrameReady)
+                       Assert.Equal(9, WindowsApplication1.RxFrame(2))
+                   End Sub)
+        End Using
+    End Sub
+End Class

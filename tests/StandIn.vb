@@ -1,0 +1,50 @@
+''' <summary>
+''' Starts a socat pseudo-terminal pair and, given an image, the ECM stand-in on one end; the
+''' program's Port setting is pointed at the other end. Without an image the test itself is the
+''' device: Device writes to and reads from the stand-in's end.
+''' </summary>
+Public Class StandIn
+    Implements IDisposable
+
+    Public Shared ReadOnly Root As String = FindRoot()
+    Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "ecm-" & Guid.NewGuid().ToString("N"))
+    Public ReadOnly SavedImage As String = Path.Combine(Folder, "saved.bin")
+    Public Device As FileStream
+    Private ReadOnly Socat As Process
+    Private ReadOnly Ecm As Process
+
+    Public Sub New(ByVal Image() As Byte, ByVal ParamArray Switches() As String)
+        Directory.CreateDirectory(Folder)
+        Socat = Process.Start(New ProcessStartInfo("socat", String.Format("pty,raw,echo=0,link={0}/ecm pty,raw,echo=0,link={0}/prog", Folder)) With {.UseShellExecute = False})
+        Dim Waited As Stopwatch = Stopwatch.StartNew()
+        Do Until File.Exists(Folder & "/prog") And File.Exists(Folder & "/ecm") Or Waited.ElapsedMilliseconds > 5000
+            Thread.Sleep(20)
+        Loop
+        If Image Is Nothing Then
+            Device = New FileStream(Folder & "/ecm", FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1)
+        Else
+            File.WriteAllBytes(Folder & "/image.bin", Image)
+            Dim Start As New ProcessStartInfo("mono", String.Format("{0}/stubs/EcmStandIn/bin/Debug/net48/EcmStandIn.exe {1}/ecm {1}/image.bin --save {2} {3}", Root, Folder, SavedImage, String.Join(" ", Switches))) With {.UseShellExecute = False, .RedirectStandardError = True}
+            Ecm = Process.Start(Start)
+            Ecm.StandardError.ReadLine()
+        End If
+        WindowsApplication1.My.MySettings.Default.ECMComPort = Folder & "/prog"
+    End Sub
+
+    Private Shared Function FindRoot() As String
+        Dim Folder As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until Directory.Exists(Path.Combine(Folder, "stubs"))
+            Folder = Path.GetDirectoryName(Folder.TrimEnd("/"c))
+        Loop
+        Return Folder
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        UI.Run(Sub() WindowsApplication1.My.MyProject.Forms.frmMain.CloseECMPort())
+        If Device IsNot Nothing Then Device.Dispose()
+        For Each P As Process In {Ecm, Socat}
+            If P IsNot Nothing AndAlso Not P.HasExited Then P.Kill()
+        Next
+        Directory.Delete(Folder, True)
+    End Sub
+End Class

@@ -1,0 +1,103 @@
+Imports System.Runtime.ExceptionServices
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs the program's windows on one thread of their own, as the program does, and answers its
+''' modal dialogs from the queue that a test fills: a file path fills and confirms a file dialog,
+''' a DialogResult closes a message box, an Action(Of Form) does what it likes with the dialog.
+''' A dialog with no answer queued is cancelled and noted in Unexpected.
+''' </summary>
+Public Module UI
+    Private Pump As Control
+    Private ReadOnly Ready As New ManualResetEvent(False)
+    Private ReadOnly Answers As New Queue(Of Object)
+    Private Answering As Boolean
+    Public ReadOnly Unexpected As New List(Of String)
+
+    Private Sub PumpLoop()
+        Pump = New Control()
+        Pump.CreateControl()
+        Dim Handle As IntPtr = Pump.Handle
+        Dim Ticker As New System.Windows.Forms.Timer() With {.Interval = 50}
+        AddHandler Ticker.Tick, AddressOf AnswerDialogs
+        Ticker.Start()
+        Ready.Set()
+        Application.Run()
+    End Sub
+
+    Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
+        If Answering Then Exit Sub
+        Answering = True
+        For Each Dialog As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal And f.Visible).ToList()
+            Dim Answer As Object = If(Answers.Count > 0, Answers.Dequeue(), Nothing)
+            If Answer Is Nothing Then
+                Unexpected.Add(Dialog.Text)
+                Dialog.DialogResult = DialogResult.Cancel
+            ElseIf TypeOf Answer Is String Then
+                Dialog.Controls.OfType(Of ComboBox)().First().Text = Answer
+                Dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open" Or b.Text = "Save").PerformClick()
+            ElseIf TypeOf Answer Is DialogResult Then
+                Dialog.DialogResult = Answer
+            Else
+                CType(Answer, Action(Of Form))(Dialog)
+            End If
+        Next
+        Answering = False
+    End Sub
+
+    ''' <summary>Queues the answers to the next dialogs, in order.</summary>
+    Public Sub Answer(ByVal ParamArray Replies() As Object)
+        Run(Sub()
+                For Each Reply As Object In Replies
+                    Answers.Enqueue(Reply)
+                Next
+            End Sub)
+    End Sub
+
+    ''' <summary>Runs the work on the windows' thread and passes back what it throws.</summary>
+    Public Sub Run(ByVal Work As Action)
+        SyncLock Ready
+            If Pump Is Nothing Then
+                Dim T As New Thread(AddressOf PumpLoop)
+                T.SetApartmentState(ApartmentState.STA)
+                T.IsBackground = True
+                T.Start()
+                Ready.WaitOne()
+            End If
+        End SyncLock
+        Dim Failure As Exception = Nothing
+        Dim Done As IAsyncResult = Pump.BeginInvoke(New MethodInvoker(Sub()
+                                                                           Try
+                                                                               Work()
+                                                                           Catch ex As Exception
+                                                                               Failure = ex
+                                                                           End Try
+                                                                       End Sub))
+        If Not Done.AsyncWaitHandle.WaitOne(120000) Then Throw New TimeoutException("The window work did not finish")
+        If Failure IsNot Nothing Then ExceptionDispatchInfo.Capture(Failure).Throw()
+    End Sub
+
+    ''' <summary>
+    ''' On the windows' thread: closes the main window of an earlier test, restores the default
+    ''' settings and opens a new main window, as the program's start does.
+    ''' </summary>
+    Public Function NewMainWindow() As WindowsApplication1.frmMain
+        WindowsApplication1.My.MyProject.Forms.frmMain = Nothing
+        WindowsApplication1.My.MySettings.Default.Reset()
+        Answers.Clear()
+        Unexpected.Clear()
+        WindowsApplication1.CancelTask = False
+        WindowsApplication1.My.MyProject.Forms.frmMain.Show()
+        Return WindowsApplication1.My.MyProject.Forms.frmMain
+    End Function
+
+    ''' <summary>Lets the windows' thread handle its messages for a while.</summary>
+    Public Sub Pause(ByVal Milliseconds As Integer)
+        Dim Waited As Stopwatch = Stopwatch.StartNew()
+        Do While Waited.ElapsedMilliseconds < Milliseconds
+            Application.DoEvents()
+            Thread.Sleep(5)
+        Loop
+    End Sub
+End Module
