@@ -284,4 +284,137 @@ Module ALDLLink
         Return ALDLRequest(Mode)
     End Function
 
+    ''' <summary>
+    ''' Reads StartAddress..EndAddress inclusive from the device into Buffer at the same addresses,
+    ''' block by block in the high-speed or normal read mode as UseHighSpeedRead says (Auto falls
+    ''' back to normal after AutoRetries failed blocks), resending a block up to ECMCommRetries
+    ''' times. Cancel stops it. BinaryRxd is set only when the whole range arrived.
+    ''' </summary>
+    Sub ALDLGetBinData(ByVal StartAddress As Long, ByVal EndAddress As Long, ByVal Buffer() As Byte)
+        Dim Address As Long = StartAddress
+        Dim HighSpeed As Boolean = My.Settings.UseHighSpeedRead <> "Disabled"
+        Dim FailedBlocks As Integer = 0
+        Dim Retries As Integer = 0
+        Dim Mode, Bytes As Integer
+        Dim Timer As Stopwatch = Stopwatch.StartNew()
+        BinaryRxd = False
+        CancelTask = False
+        Do While Address <= EndAddress And Not CancelTask
+            Mode = If(HighSpeed, HighSpeedReadMode, NormSpeedReadMode)
+            Bytes = If(HighSpeed, HighSpeedReadBytes, NormSpeedReadBytes)
+            SetTxAddress(Mode, Address, 0)
+            If ALDLExchange(Mode) AndAlso RxFrame(1) = ByteNumAdd + 1 + Bytes Then
+                Array.Copy(RxFrame, 3, Buffer, Address, Math.Min(Bytes, EndAddress - Address + 1))
+                Address = Address + Bytes
+                Retries = 0
+                ShowProgress(Address - StartAddress, EndAddress - StartAddress + 1, Timer)
+            ElseIf Not CancelTask Then
+                Retries = Retries + 1
+                frmMain.lblECMRetries.Text += 1
+                If HighSpeed And My.Settings.UseHighSpeedRead = "Auto" Then
+                    FailedBlocks = FailedBlocks + 1
+                    If FailedBlocks >= My.Settings.AutoRetries Then
+                        DetailsBoxUpdate(Comms, "High Speed Read Failing, Using Normal Speed")
+                        HighSpeed = False
+                        Retries = 0
+                    End If
+                End If
+                If Retries > My.Settings.ECMCommRetries Then
+                    DetailsBoxUpdate(ErrorMsg, "Too Many Retries At " & Hex(Address) & ", Read Aborted")
+                    Exit Do
+                End If
+            End If
+        Loop
+        BinaryRxd = Address > EndAddress
+    End Sub
+
+    ''' <summary>
+    ''' Writes WriteBin over StartAddress..EndAddress inclusive, block by block in the write modes
+    ''' as UseHighSpeedWrite says, each block acknowledged with &amp;HAA, resent and falling back as
+    ''' the reads do. A flash PCM writes with the modes of InitVXYKalReadWriteModes, gets its
+    ''' checksum fixed in WriteBin first with FlashAutoCSFix, and has the range erased first with
+    ''' EraseBeforeWrite. Sets and returns BinaryWritten.
+    ''' </summary>
+    Function WriteCalibration(ByVal StartAddress As Long, ByVal EndAddress As Long, ByVal What As String) As Boolean
+        Dim Address As Long = StartAddress
+        Dim HighSpeed As Boolean = My.Settings.UseHighSpeedWrite <> "Disabled"
+        Dim FailedBlocks As Integer = 0
+        Dim Retries As Integer = 0
+        Dim Mode, Bytes, Index As Integer
+        Dim Timer As Stopwatch = Stopwatch.StartNew()
+        BinaryWritten = False
+        CancelTask = False
+        DetailsBoxUpdate(Program, "Writing " & What & " From " & Hex(StartAddress) & " To " & Hex(EndAddress))
+        If FlashBasedPCM Then
+            InitVXYKalReadWriteModes()
+            If My.Settings.FlashAutoCSFix Then FixCheckSum()
+            If My.Settings.EraseBeforeWrite AndAlso Not EraseFlash(StartAddress, EndAddress) Then Return False
+        End If
+        Do While Address <= EndAddress And Not CancelTask
+            Mode = If(HighSpeed, HighSpeedWriteMode, NormSpeedWriteMode)
+            Bytes = Math.Min(If(HighSpeed, HighSpeedWriteBytes, NormSpeedWriteBytes), EndAddress - Address + 1)
+            Index = SetTxAddress(Mode, Address, Bytes)
+            Array.Copy(WriteBin, Address, TxFrame, Index, Bytes)
+            If ALDLExchange(Mode) AndAlso RxFrame(3) = &HAA Then
+                Address = Address + Bytes
+                Retries = 0
+                ShowProgress(Address - StartAddress, EndAddress - StartAddress + 1, Timer)
+            ElseIf Not CancelTask Then
+                Retries = Retries + 1
+                frmMain.lblECMRetries.Text += 1
+                If HighSpeed And My.Settings.UseHighSpeedWrite = "Auto" Then
+                    FailedBlocks = FailedBlocks + 1
+                    If FailedBlocks >= My.Settings.AutoRetries Then
+                        DetailsBoxUpdate(Comms, "High Speed Write Failing, Using Normal Speed")
+                        HighSpeed = False
+                        Retries = 0
+                    End If
+                End If
+                If Retries > My.Settings.ECMCommRetries Then
+                    DetailsBoxUpdate(ErrorMsg, "Too Many Retries At " & Hex(Address) & ", Write Aborted")
+                    Exit Do
+                End If
+            End If
+        Loop
+        BinaryWritten = Address > EndAddress
+        Return BinaryWritten
+    End Function
+
+    ''' <summary>
+    ''' Stores the 16-bit sum of WriteBin over CheckSumStart..CheckSumStop, high byte first, at
+    ''' CheckSumAddress: the word CheckSumSelectedFile checks.
+    ''' </summary>
+    Sub FixCheckSum()
+        Dim Sum As Integer = 0
+        For i As Long = CheckSumStart To CheckSumStop
+            Sum = (Sum + WriteBin(i)) And &HFFFF
+        Next
+        WriteBin(CheckSumAddress) = Sum >> 8
+        WriteBin(CheckSumAddress + 1) = Sum And &HFF
+        DetailsBoxUpdate(FileOp, "CheckSum Set To " & Hex(Sum))
+    End Sub
+
+    ''' <summary>Erases the range with mode 16; True once the PCM acknowledges.</summary>
+    Function EraseFlash(ByVal StartAddress As Long, ByVal EndAddress As Long) As Boolean
+        DetailsBoxUpdate(Comms, "Erasing " & Hex(StartAddress) & " To " & Hex(EndAddress))
+        SetTxAddress(Mode16, 0, 0)
+        TxFrame(1) = ByteNumAdd + 7
+        For i As Integer = 0 To 2
+            TxFrame(3 + i) = (StartAddress >> (16 - 8 * i)) And &HFF
+            TxFrame(6 + i) = (EndAddress >> (16 - 8 * i)) And &HFF
+        Next
+        If ALDLRequest(Mode16) AndAlso RxFrame(3) = &HAA Then Return True
+        DetailsBoxUpdate(ErrorMsg, "Erase Failed")
+        Return False
+    End Function
+
+    ''' <summary>Shows how far a transfer is, the rate so far and the time it still needs.</summary>
+    Private Sub ShowProgress(ByVal Done As Long, ByVal Total As Long, ByVal Timer As Stopwatch)
+        Dim Rate As Double = Done / Math.Max(Timer.Elapsed.TotalSeconds, 0.001)
+        frmMain.pbProgressBar.Maximum = Total
+        frmMain.pbProgressBar.Value = Math.Min(Done, Total)
+        frmMain.lblDataRate.Text = CInt(Rate) & " B/s"
+        frmMain.lblTimeRemaining.Text = CInt(Math.Max(Total - Done, 0) / Math.Max(Rate, 1)) & " s"
+    End Sub
+
 End Module

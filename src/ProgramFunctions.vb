@@ -1249,13 +1249,17 @@ Module ProgramFunctions
     End Sub
 
     ''' <summary>
-    ''' The flash map has a 16384 byte cal at &amp;H4000 to &amp;H7FFF and a 131072 byte image.
+    ''' The flash map has a 16384 byte cal at &amp;H4000 to &amp;H7FFF and a 131072 byte image. Its
+    ''' checksum follows the OSE 64K layout: the word at &amp;H4006, summed over &amp;H8000 to the end.
     ''' </summary>
     Sub InitFlashAddress()
         CALStart = &H4000
         CALEnd = &H7FFF
         ROMStart = 0
         ROMEnd = &H1FFFF
+        CheckSumAddress = &H4006
+        CheckSumStart = &H8000
+        CheckSumStop = &H1FFFF
     End Sub
 
     Sub InitOSE128kAddress()
@@ -1672,8 +1676,8 @@ Module ProgramFunctions
     ''' Sums every byte from CheckSumStart to CheckSumStop inclusive and keeps only the low 16 bits.
     ''' It then compares the result high byte first: the high byte must be at CheckSumAddress and
     ''' the low byte at CheckSumAddress + 1. For example, a sum of &amp;H1A2B3 wraps to &amp;HA2B3,
-    ''' so the file must hold &amp;HA2 then &amp;HB3. Only InitOSE64KAddress and InitOSE32KAddress
-    ''' set the range and address read here.
+    ''' so the file must hold &amp;HA2 then &amp;HB3. InitOSE64KAddress, InitOSE32KAddress and
+    ''' InitFlashAddress set the range and address read here.
     ''' </summary>
     Function CheckSumSelectedFile()
         Dim myvalue As Integer

@@ -14,6 +14,10 @@ Partial Public Class frmALDLEditor
         If cbbByte19.SelectedItem.Contains("(Double)") Then cbbByte18.SelectedIndex = 0
         ComboIndexChanged(cbbByte19)
     End Sub
+    Private Sub cbbByte20_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbbByte20.SelectedIndexChanged
+        If cbbByte20.SelectedItem.Contains("(Double)") Then cbbByte19.SelectedIndex = 0
+        ComboIndexChanged(cbbByte20)
+    End Sub
     Private Sub cbbByte21_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbbByte21.SelectedIndexChanged
         If cbbByte21.SelectedItem.Contains("(Double)") Then cbbByte20.SelectedIndex = 0
         ComboIndexChanged(cbbByte21)

@@ -83,6 +83,8 @@ Public Class frmMain
         DeviceConnected = False
         FlashBasedPCM = False
         UnlockedFlashPCM = False
+        BinWriteStart = 0
+        BinWriteEnd = 0
         If OpenECMPort(True) AndAlso DisableChatter(False) Then
             FindOSEDevice()
             If DeviceCodeID_str = "Unknown ECM/PCM" And My.Settings.DetectKalmaker Then FindKalmakerDevice()
@@ -148,6 +150,103 @@ Public Class frmMain
 
     Private Sub PatchNVRAMToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PatchNVRAMToolStripMenuItem.Click
         frmPatchNVRAM.Show()
+    End Sub
+
+    Private Sub btnGetBin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetBin.Click
+        If ReadDevice("Bin", ROMStart, ROMEnd) Then
+            If ROMStart <= RAMStart And ROMEnd >= RAMEnd Then ClearBinBuffer("Verbose", RAMStart, RAMEnd)
+            SaveDump("BIN Files|*.bin", ROMStart, ROMEnd, False)
+        End If
+    End Sub
+
+    Private Sub btnGetCal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetCal.Click
+        If ReadDevice("Cal", CALStart, CALEnd) Then SaveDump("CAL Files|*.cal", CALStart, CALEnd, My.Settings.PadOutCal)
+    End Sub
+
+    Private Sub btnGetRAM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetRAM.Click
+        If ReadDevice("RAM", RAMStart, RAMEnd) Then SaveDump("RAM Files|*.ram", RAMStart, RAMEnd, False)
+    End Sub
+
+    Private Sub btnGetEEPROM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetEEPROM.Click
+        If ReadDevice("EEPROM", EEPROMStart, EEPROMEnd) Then SaveDump("EEPROM Files|*.eep", EEPROMStart, EEPROMEnd, False)
+    End Sub
+
+    Private Sub btnWriteBin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWriteBin.Click
+        If OpenFile("bin") AndAlso ValidateFileContents("BIN") Then
+            If BinWriteEnd > BinWriteStart Then
+                WriteDevice("Bin", BinWriteStart, BinWriteEnd)
+            Else
+                WriteDevice("Bin", ROMStart, ROMEnd)
+            End If
+        End If
+    End Sub
+
+    Private Sub btnWriteCal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWriteCal.Click
+        If OpenFile("cal") AndAlso ValidateFileContents("CAL") Then WriteDevice("Cal", CALStart, CALEnd)
+    End Sub
+
+    ''' <summary>
+    ''' While a task runs only Cancel is live; afterwards SetUserTaskButtons sets the buttons back.
+    ''' </summary>
+    Private Sub StartTask(ByVal Task As String)
+        btnECMConnect.Enabled = False
+        DataControl.Enabled = False
+        btnCancel.Enabled = True
+        lblECMRetries.Text = 0
+        lblStatus.Text = Task & "..."
+    End Sub
+
+    Private Sub EndTask(ByVal Done As Boolean, ByVal Task As String)
+        SetUserTaskButtons()
+        lblStatus.Text = Task & If(Done, " Complete", If(CancelTask, " Cancelled", " Failed"))
+        DetailsBoxUpdate(If(Done, Program, ErrorMsg), lblStatus.Text)
+    End Sub
+
+    ''' <summary>Reads the range into DumpBin; True when all of it arrived.</summary>
+    Function ReadDevice(ByVal What As String, ByVal StartAddress As Long, ByVal EndAddress As Long) As Boolean
+        StartTask("Reading " & What)
+        DetailsBoxUpdate(Program, "Reading " & What & " From " & Hex(StartAddress) & " To " & Hex(EndAddress))
+        BinaryRxd = False
+        If OpenECMPort(False) AndAlso DisableChatter(False) Then
+            ALDLGetBinData(StartAddress, EndAddress, DumpBin)
+            If ChatterDisabled Then EnableChatter()
+        End If
+        EndTask(BinaryRxd, "Read " & What)
+        Return BinaryRxd
+    End Function
+
+    ''' <summary>Writes WriteBin over the range; True when every block was acknowledged.</summary>
+    Function WriteDevice(ByVal What As String, ByVal StartAddress As Long, ByVal EndAddress As Long) As Boolean
+        StartTask("Writing " & What)
+        BinaryWritten = False
+        If OpenECMPort(False) AndAlso DisableChatter(False) Then
+            WriteCalibration(StartAddress, EndAddress, What)
+            If ChatterDisabled Then EnableChatter()
+        End If
+        EndTask(BinaryWritten, "Write " & What)
+        Return BinaryWritten
+    End Function
+
+    ''' <summary>
+    ''' Saves DumpBin's range to a file chosen in a save dialog. Padded makes the file the ROM size,
+    ''' the range at its address and the rest &amp;HFF.
+    ''' </summary>
+    Sub SaveDump(ByVal Filter As String, ByVal StartAddress As Long, ByVal EndAddress As Long, ByVal Padded As Boolean)
+        Dim Data() As Byte
+        Dim SaveFileDialog As New SaveFileDialog With {.Filter = Filter, .Title = "Save " & Filter.Split("|"c)(0)}
+        If SaveFileDialog.ShowDialog() <> DialogResult.OK Then
+            DetailsBoxUpdate(FileOp, "File Not Saved")
+            Exit Sub
+        End If
+        If Padded Then
+            Data = Enumerable.Repeat(CByte(&HFF), ROMEnd - ROMStart + 1).ToArray()
+            Array.Copy(DumpBin, StartAddress, Data, StartAddress - ROMStart, EndAddress - StartAddress + 1)
+        Else
+            ReDim Data(EndAddress - StartAddress)
+            Array.Copy(DumpBin, StartAddress, Data, 0, Data.Length)
+        End If
+        System.IO.File.WriteAllBytes(SaveFileDialog.FileName, Data)
+        DetailsBoxUpdate(FileOp, "Saved " & Data.Length & " Bytes To " & SaveFileDialog.FileName)
     End Sub
 
 End Class

@@ -1,17 +1,9 @@
 Public Class ConnectTests
-    Private Shared Function Connect(ByVal Ecm As StandIn, Optional ByVal DeviceID As String = "F4") As WindowsApplication1.frmMain
-        Dim Main = UI.NewMainWindow()
-        WindowsApplication1.My.MySettings.Default.ECMComPort = Ecm.Folder & "/prog"
-        WindowsApplication1.My.MySettings.Default.DeviceID = DeviceID
-        Main.btnECMConnect.PerformClick()
-        Return Main
-    End Function
-
     <Fact>
     Public Sub ConnectNamesAnOSE12PAndItsVersionAndDisconnectCloses()
         Using Ecm As New StandIn(Images.OSE12P(), "--base", "8000", "--echo", "--chatter")
             UI.Run(Sub()
-                       Dim Main = Connect(Ecm)
+                       Dim Main = Ecm.Connect()
                        Assert.Equal("$12 OSE Pro  ECM 01-00-02", Main.lblStatus.Text)
                        Assert.True(Main.btnWriteCal.Enabled)
                        Assert.False(Main.btnGetEEPROM.Enabled)
@@ -27,7 +19,7 @@ Public Class ConnectTests
     Public Sub ConnectFindsAKalmakerAfterTheOSESearch()
         Using Ecm As New StandIn(Images.KalmakerW50(), "--echo")
             UI.Run(Sub()
-                       Dim Main = Connect(Ecm)
+                       Dim Main = Ecm.Connect()
                        Assert.Equal("Kalmaker Workshop W50 PCM 01-02-03", Main.lblStatus.Text)
                        Assert.Equal(&H5BFF, WindowsApplication1.CALEnd)
                    End Sub)
@@ -38,7 +30,7 @@ Public Class ConnectTests
     Public Sub ConnectFindsAnOpenProjectFactoryDevice()
         Using Ecm As New StandIn(Images.OpenProject11C(), "--echo")
             UI.Run(Sub()
-                       Dim Main = Connect(Ecm)
+                       Dim Main = Ecm.Connect()
                        Assert.Equal("Factory RT 11CR VR V8 AUTO PCM delcohacking.net", Main.lblStatus.Text)
                        Assert.True(Main.btnWriteCal.Enabled)
                        Assert.False(Main.btnWriteBin.Enabled)
@@ -50,7 +42,7 @@ Public Class ConnectTests
     Public Sub ConnectUnlocksALockedFlashPCM()
         Using Ecm As New StandIn(Images.FlashVY(), "--echo", "--locked", "--id", "F7")
             UI.Run(Sub()
-                       Dim Main = Connect(Ecm, "F7")
+                       Dim Main = Ecm.Connect("F7")
                        Assert.StartsWith("VY Flash PCM", Main.lblStatus.Text)
                        Assert.True(WindowsApplication1.UnlockedFlashPCM)
                        Assert.Equal("92118B", WindowsApplication1.DeviceCodeBase)
@@ -65,7 +57,7 @@ Public Class ConnectTests
         Using Line As New StandIn(Nothing)
             UI.Run(Sub()
                        WindowsApplication1.My.MySettings.Default.ECMCommRetries = 1
-                       Dim Main = Connect(Line)
+                       Dim Main = Line.Connect()
                        Assert.StartsWith("Nothing Connected", Main.lblStatus.Text)
                        Assert.False(Main.SerialPort_ECM.IsOpen)
                        Assert.Equal("Connect To ECM", Main.btnECMConnect.Text)

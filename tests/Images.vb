@@ -63,4 +63,21 @@ Public Module Images
         FixCheckSum(Image, 0, &H8000, &H4006)
         Return Image
     End Function
+
+    ''' <summary>The OSE 12P image with an ALDL area of version 01-00-02 layout: four message
+    ''' bytes at &amp;H9D49, slot n at &amp;H9D4E + 2n naming ALDL12P_RAM(3 + n Mod 10), and
+    ''' scheduler slot n at &amp;H9B00 + 2n naming ALDL12PV102_scheduleRAM(n Mod 9).</summary>
+    Public Function OSE12PWithALDL() As Byte()
+        Dim Image() As Byte = OSE12P()
+        Image(&H9D49 - &H8000) = 5
+        For n As Integer = 0 To 23
+            Dim Address As Integer = WindowsApplication1.ALDL12P_RAM(3 + n Mod 10)
+            Put(Image, &H9D4E - &H8000 + 2 * n, "", Address >> 8, Address And &HFF)
+        Next
+        For n As Integer = 0 To 15
+            Dim Slot As Integer = WindowsApplication1.ALDL12PV102_scheduleRAM(n Mod 9)
+            Put(Image, &H9B00 - &H8000 + 2 * n, "", Slot >> 8, Slot And &HFF)
+        Next
+        Return Image
+    End Function
 End Module

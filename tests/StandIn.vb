@@ -31,6 +31,15 @@ Public Class StandIn
         WindowsApplication1.My.MySettings.Default.ECMComPort = Folder & "/prog"
     End Sub
 
+    ''' <summary>On the windows' thread: a new main window connected to this line.</summary>
+    Public Function Connect(Optional ByVal DeviceID As String = "F4") As WindowsApplication1.frmMain
+        Dim Main = UI.NewMainWindow()
+        WindowsApplication1.My.MySettings.Default.ECMComPort = Folder & "/prog"
+        WindowsApplication1.My.MySettings.Default.DeviceID = DeviceID
+        Main.btnECMConnect.PerformClick()
+        Return Main
+    End Function
+
     Private Shared Function FindRoot() As String
         Dim Folder As String = AppDomain.CurrentDomain.BaseDirectory
         Do Until Directory.Exists(Path.Combine(Folder, "stubs"))

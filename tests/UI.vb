@@ -30,12 +30,16 @@ Public Module UI
         If Answering Then Exit Sub
         Answering = True
         For Each Dialog As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal And f.Visible).ToList()
-            Dim Answer As Object = If(Answers.Count > 0, Answers.Dequeue(), Nothing)
+            Dim Answer As Object = Nothing
+            SyncLock Answers
+                If Answers.Count > 0 Then Answer = Answers.Dequeue()
+            End SyncLock
             If Answer Is Nothing Then
                 Unexpected.Add(Dialog.Text)
                 Dialog.DialogResult = DialogResult.Cancel
             ElseIf TypeOf Answer Is String Then
-                Dialog.Controls.OfType(Of ComboBox)().First().Text = Answer
+                Dim NameLabel As Label = Dialog.Controls.OfType(Of Label)().First(Function(l) l.Text = "File name:")
+                Dialog.Controls.OfType(Of ComboBox)().First(Function(c) Math.Abs(c.Top - NameLabel.Top) < 10).Text = Answer
                 Dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open" Or b.Text = "Save").PerformClick()
             ElseIf TypeOf Answer Is DialogResult Then
                 Dialog.DialogResult = Answer
@@ -48,11 +52,11 @@ Public Module UI
 
     ''' <summary>Queues the answers to the next dialogs, in order.</summary>
     Public Sub Answer(ByVal ParamArray Replies() As Object)
-        Run(Sub()
-                For Each Reply As Object In Replies
-                    Answers.Enqueue(Reply)
-                Next
-            End Sub)
+        SyncLock Answers
+            For Each Reply As Object In Replies
+                Answers.Enqueue(Reply)
+            Next
+        End SyncLock
     End Sub
 
     ''' <summary>Runs the work on the windows' thread and passes back what it throws.</summary>
@@ -83,6 +87,9 @@ Public Module UI
     ''' settings and opens a new main window, as the program's start does.
     ''' </summary>
     Public Function NewMainWindow() As WindowsApplication1.frmMain
+        For Each Window As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            Window.Dispose()
+        Next
         WindowsApplication1.My.MyProject.Forms.frmMain = Nothing
         WindowsApplication1.My.MySettings.Default.Reset()
         Answers.Clear()
@@ -91,6 +98,16 @@ Public Module UI
         WindowsApplication1.My.MyProject.Forms.frmMain.Show()
         Return WindowsApplication1.My.MyProject.Forms.frmMain
     End Function
+
+    ''' <summary>On the windows' thread: runs the action once, after the time given.</summary>
+    Public Sub After(ByVal Milliseconds As Integer, ByVal Action As Action)
+        Dim Once As New System.Windows.Forms.Timer() With {.Interval = Milliseconds}
+        AddHandler Once.Tick, Sub()
+                                  Once.Stop()
+                                  Action()
+                              End Sub
+        Once.Start()
+    End Sub
 
     ''' <summary>Lets the windows' thread handle its messages for a while.</summary>
     Public Sub Pause(ByVal Milliseconds As Integer)

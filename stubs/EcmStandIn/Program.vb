@@ -4,8 +4,10 @@
 ''' pseudo-terminal pair and answers each frame it gets by the ALDL link contract, working from
 ''' the image and the frame: reads, mode 1 messages, chatter on/off, block writes, erase, the
 ''' flash PCM security exchange, a logger clock and the Logger V2 pass-through. Nothing is canned.
+''' A --locked device is a flash PCM: like flash memory, a write only clears bits until an erase.
+''' --drop N loses every Nth frame it gets, as a noisy line does.
 ''' Usage: EcmStandIn PTY IMAGE [--base HEX] [--id HEX] [--chatter] [--echo] [--heartbeat]
-'''        [--locked] [--bcm HEX] [--save FILE]
+'''        [--locked] [--bcm HEX] [--save FILE] [--drop N]
 ''' </summary>
 Module Program
     Const LenBase As Integer = &H55
@@ -18,6 +20,9 @@ Module Program
     Dim Echo As Boolean
     Dim HeartBeat As Boolean
     Dim Locked As Boolean
+    Dim Flash As Boolean
+    Dim Drop As Integer
+    Dim Frames As Integer
     Dim Seed As Integer = -1
     Dim SaveFile As String
     Dim ClockOffset As TimeSpan = TimeSpan.Zero
@@ -27,7 +32,7 @@ Module Program
 
     Function Main(ByVal Args() As String) As Integer
         If Args.Length < 2 Then
-            Console.Error.WriteLine("usage: EcmStandIn PTY IMAGE [--base HEX] [--id HEX] [--chatter] [--echo] [--heartbeat] [--locked] [--bcm HEX] [--save FILE]")
+            Console.Error.WriteLine("usage: EcmStandIn PTY IMAGE [--base HEX] [--id HEX] [--chatter] [--echo] [--heartbeat] [--locked] [--bcm HEX] [--save FILE] [--drop N]")
             Return 2
         End If
         For i As Integer = 2 To Args.Length - 1
@@ -39,7 +44,8 @@ Module Program
                 Case "--chatter" : Chatter = True
                 Case "--echo" : Echo = True
                 Case "--heartbeat" : HeartBeat = True
-                Case "--locked" : Locked = True
+                Case "--locked" : Locked = True : Flash = True
+                Case "--drop" : i += 1 : Drop = CInt(Args(i))
             End Select
         Next
         Dim Image() As Byte = File.ReadAllBytes(Args(1))
@@ -97,6 +103,8 @@ Module Program
 
     ''' <summary>Answers one good frame; Data is the count of bytes after MODE.</summary>
     Sub Answer(ByVal F() As Byte, ByVal Data As Integer)
+        Frames += 1
+        If Drop > 0 AndAlso Frames Mod Drop = 0 Then Exit Sub
         Dim Id As Byte = F(0)
         Dim Mode As Byte = F(2)
         If Id = &HE2 And Mode = &H22 Then
@@ -137,7 +145,9 @@ Module Program
                 If Locked Then Refuse(Id) : Exit Sub
                 Dim AddressBytes As Integer = If((Data - 2) Mod 8 = 0, 2, 3)
                 Dim Address As Integer = GetAddress(F, 3, AddressBytes)
-                Array.Copy(F, 3 + AddressBytes, Memory, Address, Data - AddressBytes)
+                For i As Integer = 0 To Data - AddressBytes - 1
+                    Memory(Address + i) = If(Flash, Memory(Address + i) And F(3 + AddressBytes + i), F(3 + AddressBytes + i))
+                Next
                 Stored()
                 Send(New Byte() {Id, LenBase + 2, Mode, &HAA})
             Case 16
