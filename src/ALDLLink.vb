@@ -23,17 +23,15 @@ Module ALDLLink
     End Sub
 
     ''' <summary>
-    ''' Sends one frame once the line allows it: InterFrameDelay ms after the last byte received,
-    ''' WaitForSilence ms of quiet (only while connecting when SilenceOnlyConnect is set), and with
-    ''' DetectHeartBeat only right after the heartbeat frame. FrameSent tells whether it went out.
-    ''' Anything received before the send is dropped, since it cannot be the answer.
+    ''' Sends one frame, opening the port first if it is closed, once the line allows it:
+    ''' InterFrameDelay ms after the last byte received, WaitForSilence ms of quiet (only while
+    ''' connecting when SilenceOnlyConnect is set), and with DetectHeartBeat only right after the
+    ''' heartbeat frame. FrameSent tells whether it went out. Anything received before the send is
+    ''' dropped, since it cannot be the answer.
     ''' </summary>
     Sub ALDLTxFrame(ByVal Frame() As Byte, ByRef FrameSent As Boolean)
         FrameSent = False
-        If Not frmMain.SerialPort_ECM.IsOpen Then
-            DetailsBoxUpdate(ErrorMsg, "Port Not Open, Frame Not Sent")
-            Exit Sub
-        End If
+        If Not frmMain.OpenECMPort(False) Then Exit Sub
         Dim Waited As Stopwatch = Stopwatch.StartNew()
         Dim Quiet As Integer = My.Settings.InterFrameDelay
         If (Not My.Settings.SilenceOnlyConnect Or Not DeviceConnected) And My.Settings.WaitForSilence > Quiet Then

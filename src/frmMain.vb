@@ -16,7 +16,8 @@ Public Class frmMain
 
     ''' <summary>
     ''' Opens SerialPort_ECM on the port and baud rate in the settings, unless it is open already.
-    ''' Verbose reports the opening in the details box.
+    ''' Verbose reports the opening in the details box. With LoggerPassThrough set, a Logger V2 on
+    ''' the line is then told to pass the traffic through.
     ''' </summary>
     Public Function OpenECMPort(ByVal Verbose As Boolean) As Boolean
         Try
@@ -28,6 +29,7 @@ Public Class frmMain
                 RxFrameReady = False
                 EchoFinished = True
                 If Verbose Then DetailsBoxUpdate(Comms, SerialPort_ECM.PortName & " Open At " & SerialPort_ECM.BaudRate & " Baud")
+                If My.Settings.LoggerPassThrough Then LoggerPassThrough()
             End If
             Return True
         Catch ex As Exception
@@ -35,6 +37,22 @@ Public Class frmMain
             Return False
         End Try
     End Function
+
+    ''' <summary>
+    ''' Sends the Logger V2 pass-through frame: pass-through on, to ALDL or '808 by LoggerMode.
+    ''' </summary>
+    Private Sub LoggerPassThrough()
+        TxFrame(0) = LoggerV2_ID
+        TxFrame(1) = ByteNumAdd + 3
+        TxFrame(2) = Mode22
+        TxFrame(3) = LoggerV2_EnablePartPass
+        TxFrame(4) = If(My.Settings.LoggerMode = "'808", LoggerV2_Enable808Pass, LoggerV2_EnableALDLPass)
+        If ALDLRequest(Mode22) Then
+            DetailsBoxUpdate(Comms, "Logger V2 Pass Through On (" & My.Settings.LoggerMode & ")")
+        Else
+            DetailsBoxUpdate(ErrorMsg, "Logger V2 Pass Through Not Answered")
+        End If
+    End Sub
 
     Public Sub CloseECMPort()
         Try

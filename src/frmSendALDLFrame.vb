@@ -366,7 +366,7 @@ Public Class frmSendALDLFrame
             frmMain.SerialPort_ECM.StopBits = IO.Ports.StopBits.One
             frmMain.SerialPort_ECM.Handshake = IO.Ports.Handshake.None
             frmMain.SerialPort_ECM.ReadBufferSize = 1000
-            frmMain.SerialPort_ECM.ReceivedBytesThreshold = 1
+            ' ReceivedBytesThreshold keeps its default of 1: Mono throws on setting it.
             frmMain.SerialPort_ECM.PortName = My.Settings.ECMComPort
             frmMain.SerialPort_ECM.Open()
             Call ProgramFunctions.DetailsBoxUpdate("Orange", frmMain.SerialPort_ECM.PortName & " Open")

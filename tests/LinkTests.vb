@@ -1,8 +1,7 @@
 ''' <summary>The frame rules of the serial link, with the test as the device on the line.</summary>
 Public Class LinkTests
     Private Shared Sub Wire(ByVal Line As StandIn, ByVal ParamArray Bytes() As Byte)
-        Line.Device.Write(Bytes, 0, Bytes.Length)
-        Line.Device.Flush()
+        Line.Say(Bytes)
         UI.Pause(20)
         WindowsApplication1.ReceiveALDL()
     End Sub

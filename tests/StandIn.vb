@@ -40,6 +40,29 @@ Public Class StandIn
         Return Main
     End Function
 
+    ''' <summary>Puts the bytes on the line as the device.</summary>
+    Public Sub Say(ByVal ParamArray Bytes() As Byte)
+        Device.Write(Bytes, 0, Bytes.Length)
+        Device.Flush()
+    End Sub
+
+    ''' <summary>The bytes the program sent to the line within the time given, at most Count.</summary>
+    Public Function Heard(ByVal Count As Integer, ByVal Milliseconds As Integer) As Byte()
+        Dim Bytes As New List(Of Byte)
+        Dim Reader As Task = Task.Run(Sub()
+                                          For i As Integer = 1 To Count
+                                              Dim Got As Byte = Device.ReadByte()
+                                              SyncLock Bytes
+                                                  Bytes.Add(Got)
+                                              End SyncLock
+                                          Next
+                                      End Sub)
+        Reader.Wait(Milliseconds)
+        SyncLock Bytes
+            Return Bytes.ToArray()
+        End SyncLock
+    End Function
+
     Private Shared Function FindRoot() As String
         Dim Folder As String = AppDomain.CurrentDomain.BaseDirectory
         Do Until Directory.Exists(Path.Combine(Folder, "stubs"))

@@ -4,7 +4,7 @@ Imports System.Runtime.ExceptionServices
 
 ''' <summary>
 ''' Runs the program's windows on one thread of their own, as the program does, and answers its
-''' modal dialogs from the queue that a test fills: a file path fills and confirms a file dialog,
+''' modal dialogs, the newest first, from the queue that a test fills: a file path fills and confirms a file dialog,
 ''' a DialogResult closes a message box, an Action(Of Form) does what it likes with the dialog.
 ''' A dialog with no answer queued is cancelled and noted in Unexpected.
 ''' </summary>
@@ -29,7 +29,8 @@ Public Module UI
     Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
         If Answering Then Exit Sub
         Answering = True
-        For Each Dialog As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal And f.Visible).ToList()
+        Dim Dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal And f.Visible)
+        If Dialog IsNot Nothing Then
             Dim Answer As Object = Nothing
             SyncLock Answers
                 If Answers.Count > 0 Then Answer = Answers.Dequeue()
@@ -46,7 +47,7 @@ Public Module UI
             Else
                 CType(Answer, Action(Of Form))(Dialog)
             End If
-        Next
+        End If
         Answering = False
     End Sub
 
