@@ -1131,38 +1131,49 @@ Module ProgramFunctions
                 ' from WriteBin at &H4000.
                 DeviceCodeBase = Encoding.Default.GetChars(RxFrame, 3, 6)
                 If GetModexData(2, &H2080) Then
-                    Select Case Encoding.Default.GetChars(RxFrame, 3, 10)
-                        Case "P0500DXZ02"
-                            DeviceCodeID_str = "VX Flash PCM"
-                        Case "P1202BXZ01"
-                            DeviceCodeID_str = "VY Flash PCM"
-                        Case "P1202DXZ01"
-                            DeviceCodeID_str = "VY II Flash PCM"
-                        Case "WK01CAXZ01"
-                            DeviceCodeID_str = "VY LPG Flash PCM"
-                        Case Else
-                            ' Fallback that looks for a 5 character ID at &H7FF9. If this read
-                            ' fails, DeviceCodeID_str keeps whatever value it had before this
-                            ' call.
-                            If GetModexData(2, &H7FF9) Then
-                                Select Case Encoding.Default.GetChars(RxFrame, 3, 5)
-                                    Case "WDSA0", "WDSA1", "WDSA3", "WDSA4", "WDSA5", "WDSA6", _
-                                        "WDSB0", "WDSB1", "WDSB3", "WDSB4"
-                                        DeviceCodeID_str = "Kalmaker Flash PCM"
-                                    Case Else
-                                        If DebugEnabled = True Then
-                                            PrintDebug()
-                                            DetailsBoxUpdate("Orange", "Unknown Flash PCM Found - " & Encoding.Default.GetChars(RxFrame, 3, 10))
-                                        End If
-                                        DeviceCodeID_str = "Unknown Flash PCM"
-                                End Select
-                            End If
-                    End Select
+                    If FlashPCMName(Encoding.Default.GetChars(RxFrame, 3, 10)) <> "" Then
+                        DeviceCodeID_str = FlashPCMName(Encoding.Default.GetChars(RxFrame, 3, 10))
+                    Else
+                        ' Fallback that looks for a 5 character ID at &H7FF9. If this read
+                        ' fails, DeviceCodeID_str keeps whatever value it had before this
+                        ' call.
+                        If GetModexData(2, &H7FF9) Then
+                            Select Case Encoding.Default.GetChars(RxFrame, 3, 5)
+                                Case "WDSA0", "WDSA1", "WDSA3", "WDSA4", "WDSA5", "WDSA6", _
+                                    "WDSB0", "WDSB1", "WDSB3", "WDSB4"
+                                    DeviceCodeID_str = "Kalmaker Flash PCM"
+                                Case Else
+                                    If DebugEnabled = True Then
+                                        PrintDebug()
+                                        DetailsBoxUpdate("Orange", "Unknown Flash PCM Found - " & Encoding.Default.GetChars(RxFrame, 3, 10))
+                                    End If
+                                    DeviceCodeID_str = "Unknown Flash PCM"
+                            End Select
+                        End If
+                    End If
                     Return True
                 End If
             End If
         End If
         Return False
+    End Function
+
+    ''' <summary>
+    ''' The flash PCM that a 10 character part number (at &amp;H2080) belongs to, or "" for one
+    ''' not known.
+    ''' </summary>
+    Function FlashPCMName(ByVal PartNumber As String) As String
+        Select Case PartNumber
+            Case "P0500DXZ02"
+                Return "VX Flash PCM"
+            Case "P1202BXZ01"
+                Return "VY Flash PCM"
+            Case "P1202DXZ01"
+                Return "VY II Flash PCM"
+            Case "WK01CAXZ01"
+                Return "VY LPG Flash PCM"
+        End Select
+        Return ""
     End Function
 
     Function IdentifyUsingTech1Cal()

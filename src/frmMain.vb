@@ -166,6 +166,21 @@ Public Class frmMain
     End Sub
 
 
+    Private Sub MigrateOSECalToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MigrateOSECalToolStripMenuItem.Click
+        frmMigrateOSECal.Show()
+    End Sub
+
+    ''' <summary>Asks for a bin, then shows what frmIdentifyBin finds in it.</summary>
+    Private Sub IdentifyBinToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IdentifyBinToolStripMenuItem.Click
+        Dim OpenFileDialog As New OpenFileDialog With {.Filter = "BIN Files|*.bin", .Title = "Open Bin File"}
+        If OpenFileDialog.ShowDialog() = DialogResult.OK Then
+            Using Identify As New frmIdentifyBin
+                Identify.IdentifyBin(OpenFileDialog.FileName)
+                Identify.ShowDialog()
+            End Using
+        End If
+    End Sub
+
     Private Sub PatchNVRAMToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PatchNVRAMToolStripMenuItem.Click
         frmPatchNVRAM.Show()
     End Sub

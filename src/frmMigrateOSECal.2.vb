@@ -5,6 +5,37 @@ Partial Public Class frmMigrateOSECal
 
 
     ''' <summary>
+    ''' Builds the patch definition that takes the loaded cal from OSEVerInteger to
+    ''' ConvertToVersionInt and applies it with ModifyBin. The change it defines is the version
+    ''' itself: the three version bytes after the header at OSEIndex + 13 become the chosen
+    ''' version. Returns True when the cal was changed.
+    ''' </summary>
+    Function MigrateOSEBin() As Boolean
+        Dim AddressArray(2) As Integer
+        Dim DataArray(2) As Byte
+        Dim FunctionArray(2) As String
+        Dim Version() As String = cbbConvertTo.SelectedItem.ToString().Split("-"c)
+        If ConvertToVersionInt = OSEVerInteger Then
+            DetailsBoxUpdate("Yellow", "Cal Is Already Version " & OSEVer & ", Nothing Changed")
+            MsgBox("The Cal Is Already Version " & OSEVer & ", Nothing To Change", MsgBoxStyle.Information, "Migrate OSE Cal File")
+            Return False
+        End If
+        For i As Integer = 0 To 2
+            AddressArray(i) = OSEIndex + 13 + i
+            DataArray(i) = Convert.ToByte(Version(i), 16)
+            FunctionArray(i) = "r"
+        Next
+        ProgressBar1.Maximum = 3
+        ModifyBin(AddressArray, DataArray, FunctionArray, 3)
+        ProgressBar1.Value = ProgressBar1.Maximum
+        DetailsBoxUpdate("Yellow", "Cal Migrated From " & OSEVer & " To " & cbbConvertTo.SelectedItem)
+        OSEVer = cbbConvertTo.SelectedItem
+        OSEVerInteger = ConvertToVersionInt
+        lblCalVer.Text = OSEVer
+        Return True
+    End Function
+
+    ''' <summary>
     ''' Changes are applied in array order, so each address refers to the buffer as earlier changes
     ''' left it. An insert or delete moves every later byte by one.
     ''' </summary>

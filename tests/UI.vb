@@ -14,6 +14,7 @@ Public Module UI
     Private ReadOnly Answers As New Queue(Of Object)
     Private Answering As Boolean
     Public ReadOnly Unexpected As New List(Of String)
+    Public ReadOnly Asked As New List(Of String)
 
     Private Sub PumpLoop()
         Pump = New Control()
@@ -31,6 +32,7 @@ Public Module UI
         Answering = True
         Dim Dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal And f.Visible)
         If Dialog IsNot Nothing Then
+            Asked.Add(Dialog.Text)
             Dim Answer As Object = Nothing
             SyncLock Answers
                 If Answers.Count > 0 Then Answer = Answers.Dequeue()
@@ -95,6 +97,7 @@ Public Module UI
         WindowsApplication1.My.MySettings.Default.Reset()
         Answers.Clear()
         Unexpected.Clear()
+        Asked.Clear()
         WindowsApplication1.CancelTask = False
         WindowsApplication1.My.MyProject.Forms.frmMain.Show()
         Return WindowsApplication1.My.MyProject.Forms.frmMain
