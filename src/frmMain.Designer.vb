@@ -235,51 +235,51 @@ Partial Class frmMain
         '
         'Label2
         '
-        Me.Label2.Location = New System.Drawing.Point(70, 225)
+        Me.Label2.Location = New System.Drawing.Point(12, 225)
         Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(60, 16)
+        Me.Label2.Size = New System.Drawing.Size(70, 16)
         Me.Label2.Text = "Time Left:"
         '
         'Label3
         '
-        Me.Label3.Location = New System.Drawing.Point(280, 225)
+        Me.Label3.Location = New System.Drawing.Point(200, 225)
         Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(60, 16)
+        Me.Label3.Size = New System.Drawing.Size(55, 16)
         Me.Label3.Text = "Retries:"
         '
         'Label4
         '
-        Me.Label4.Location = New System.Drawing.Point(430, 225)
+        Me.Label4.Location = New System.Drawing.Point(340, 225)
         Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(60, 16)
+        Me.Label4.Size = New System.Drawing.Size(40, 16)
         Me.Label4.Text = "Rate:"
         '
         'lblStatus
         '
-        Me.lblStatus.Location = New System.Drawing.Point(140, 175)
+        Me.lblStatus.Location = New System.Drawing.Point(75, 175)
         Me.lblStatus.Name = "lblStatus"
-        Me.lblStatus.Size = New System.Drawing.Size(440, 16)
+        Me.lblStatus.Size = New System.Drawing.Size(500, 16)
         Me.lblStatus.Text = "Not Connected"
         '
         'lblTimeRemaining
         '
-        Me.lblTimeRemaining.Location = New System.Drawing.Point(140, 225)
+        Me.lblTimeRemaining.Location = New System.Drawing.Point(85, 225)
         Me.lblTimeRemaining.Name = "lblTimeRemaining"
-        Me.lblTimeRemaining.Size = New System.Drawing.Size(140, 16)
+        Me.lblTimeRemaining.Size = New System.Drawing.Size(90, 16)
         Me.lblTimeRemaining.Text = ""
         '
         'lblECMRetries
         '
-        Me.lblECMRetries.Location = New System.Drawing.Point(330, 225)
+        Me.lblECMRetries.Location = New System.Drawing.Point(258, 225)
         Me.lblECMRetries.Name = "lblECMRetries"
-        Me.lblECMRetries.Size = New System.Drawing.Size(80, 16)
+        Me.lblECMRetries.Size = New System.Drawing.Size(60, 16)
         Me.lblECMRetries.Text = ""
         '
         'lblDataRate
         '
-        Me.lblDataRate.Location = New System.Drawing.Point(470, 225)
+        Me.lblDataRate.Location = New System.Drawing.Point(385, 225)
         Me.lblDataRate.Name = "lblDataRate"
-        Me.lblDataRate.Size = New System.Drawing.Size(110, 16)
+        Me.lblDataRate.Size = New System.Drawing.Size(120, 16)
         Me.lblDataRate.Text = ""
         '
         'pbProgressBar

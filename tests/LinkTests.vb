@@ -62,4 +62,32 @@ Public Class LinkTests
                    End Sub)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub WithDetectHeartBeatFramesGoOutOnlyAfterTheHeartbeat()
+        Using Ecm As New StandIn(Images.OSE12P(), "--base", "8000", "--echo", "--heartbeat")
+            UI.Run(Sub()
+                       Dim Main = UI.NewMainWindow()
+                       WindowsApplication1.My.MySettings.Default.ECMComPort = Ecm.Folder & "/prog"
+                       WindowsApplication1.My.MySettings.Default.DetectHeartBeat = True
+                       Main.btnECMConnect.PerformClick()
+                       Assert.Equal("$12 OSE Pro  ECM 01-00-02", Main.lblStatus.Text)
+                   End Sub)
+        End Using
+        Using Line As New StandIn(Nothing)
+            UI.Run(Sub()
+                       Dim Main = UI.NewMainWindow()
+                       Dim Settings = WindowsApplication1.My.MySettings.Default
+                       Settings.ECMComPort = Line.Folder & "/prog"
+                       Settings.DetectHeartBeat = True
+                       Settings.HeartBeatTimeOut = 20
+                       Main.OpenECMPort(False)
+                       Dim Sent As Boolean = True
+                       WindowsApplication1.ALDLTxFrame({&HF4, &H56, &H8, &HAE}, Sent)
+                       Assert.False(Sent)
+                       Assert.Contains("No HeartBeat Detected", Main.rtbDetails.Text)
+                   End Sub)
+            Assert.Empty(Line.Heard(1, 300))
+        End Using
+    End Sub
 End Class
