@@ -306,21 +306,8 @@ Module ALDLLink
                 Address = Address + Bytes
                 Retries = 0
                 ShowProgress(Address - StartAddress, EndAddress - StartAddress + 1, Timer)
-            ElseIf Not CancelTask Then
-                Retries = Retries + 1
-                frmMain.lblECMRetries.Text += 1
-                If HighSpeed And My.Settings.UseHighSpeedRead = "Auto" Then
-                    FailedBlocks = FailedBlocks + 1
-                    If FailedBlocks >= My.Settings.AutoRetries Then
-                        DetailsBoxUpdate(Comms, "High Speed Read Failing, Using Normal Speed")
-                        HighSpeed = False
-                        Retries = 0
-                    End If
-                End If
-                If Retries > My.Settings.ECMCommRetries Then
-                    DetailsBoxUpdate(ErrorMsg, "Too Many Retries At " & Hex(Address) & ", Read Aborted")
-                    Exit Do
-                End If
+            ElseIf Not CancelTask AndAlso BlockFailed(HighSpeed, My.Settings.UseHighSpeedRead, FailedBlocks, Retries, Address, "Read") Then
+                Exit Do
             End If
         Loop
         BinaryRxd = Address > EndAddress
@@ -342,7 +329,6 @@ Module ALDLLink
         Dim Timer As Stopwatch = Stopwatch.StartNew()
         BinaryWritten = False
         CancelTask = False
-        DetailsBoxUpdate(Program, "Writing " & What & " From " & Hex(StartAddress) & " To " & Hex(EndAddress))
         If FlashBasedPCM Then
             InitVXYKalReadWriteModes()
             If My.Settings.FlashAutoCSFix Then FixCheckSum()
@@ -357,25 +343,35 @@ Module ALDLLink
                 Address = Address + Bytes
                 Retries = 0
                 ShowProgress(Address - StartAddress, EndAddress - StartAddress + 1, Timer)
-            ElseIf Not CancelTask Then
-                Retries = Retries + 1
-                frmMain.lblECMRetries.Text += 1
-                If HighSpeed And My.Settings.UseHighSpeedWrite = "Auto" Then
-                    FailedBlocks = FailedBlocks + 1
-                    If FailedBlocks >= My.Settings.AutoRetries Then
-                        DetailsBoxUpdate(Comms, "High Speed Write Failing, Using Normal Speed")
-                        HighSpeed = False
-                        Retries = 0
-                    End If
-                End If
-                If Retries > My.Settings.ECMCommRetries Then
-                    DetailsBoxUpdate(ErrorMsg, "Too Many Retries At " & Hex(Address) & ", Write Aborted")
-                    Exit Do
-                End If
+            ElseIf Not CancelTask AndAlso BlockFailed(HighSpeed, My.Settings.UseHighSpeedWrite, FailedBlocks, Retries, Address, What & " Write") Then
+                Exit Do
             End If
         Loop
         BinaryWritten = Address > EndAddress
         Return BinaryWritten
+    End Function
+
+    ''' <summary>
+    ''' Counts a block that failed in lblECMRetries; at Auto, after AutoRetries failed blocks the
+    ''' transfer falls back to normal speed. True once the block has been resent ECMCommRetries
+    ''' times and the transfer must stop.
+    ''' </summary>
+    Private Function BlockFailed(ByRef HighSpeed As Boolean, ByVal UseHighSpeed As String, ByRef FailedBlocks As Integer, ByRef Retries As Integer, ByVal Address As Long, ByVal Task As String) As Boolean
+        Retries = Retries + 1
+        frmMain.lblECMRetries.Text += 1
+        If HighSpeed And UseHighSpeed = "Auto" Then
+            FailedBlocks = FailedBlocks + 1
+            If FailedBlocks >= My.Settings.AutoRetries Then
+                DetailsBoxUpdate(Comms, "High Speed " & Task & " Failing, Using Normal Speed")
+                HighSpeed = False
+                Retries = 0
+            End If
+        End If
+        If Retries > My.Settings.ECMCommRetries Then
+            DetailsBoxUpdate(ErrorMsg, "Too Many Retries At " & Hex(Address) & ", " & Task & " Aborted")
+            Return True
+        End If
+        Return False
     End Function
 
     ''' <summary>

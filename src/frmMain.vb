@@ -186,78 +186,64 @@ Public Class frmMain
     End Sub
 
     Private Sub btnGetBin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetBin.Click
-        If ReadDevice("Bin", ROMStart, ROMEnd) Then
+        If RunTask("Read", "Bin", ROMStart, ROMEnd) Then
             If ROMStart <= RAMStart And ROMEnd >= RAMEnd Then ClearBinBuffer("Verbose", RAMStart, RAMEnd)
             SaveDump("BIN Files|*.bin", ROMStart, ROMEnd, False)
         End If
     End Sub
 
     Private Sub btnGetCal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetCal.Click
-        If ReadDevice("Cal", CALStart, CALEnd) Then SaveDump("CAL Files|*.cal", CALStart, CALEnd, My.Settings.PadOutCal)
+        If RunTask("Read", "Cal", CALStart, CALEnd) Then SaveDump("CAL Files|*.cal", CALStart, CALEnd, My.Settings.PadOutCal)
     End Sub
 
     Private Sub btnGetRAM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetRAM.Click
-        If ReadDevice("RAM", RAMStart, RAMEnd) Then SaveDump("RAM Files|*.ram", RAMStart, RAMEnd, False)
+        If RunTask("Read", "RAM", RAMStart, RAMEnd) Then SaveDump("RAM Files|*.ram", RAMStart, RAMEnd, False)
     End Sub
 
     Private Sub btnGetEEPROM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetEEPROM.Click
-        If ReadDevice("EEPROM", EEPROMStart, EEPROMEnd) Then SaveDump("EEPROM Files|*.eep", EEPROMStart, EEPROMEnd, False)
+        If RunTask("Read", "EEPROM", EEPROMStart, EEPROMEnd) Then SaveDump("EEPROM Files|*.eep", EEPROMStart, EEPROMEnd, False)
     End Sub
 
     Private Sub btnWriteBin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWriteBin.Click
         If OpenFile("bin") AndAlso ValidateFileContents("BIN") Then
             If BinWriteEnd > BinWriteStart Then
-                WriteDevice("Bin", BinWriteStart, BinWriteEnd)
+                RunTask("Write", "Bin", BinWriteStart, BinWriteEnd)
             Else
-                WriteDevice("Bin", ROMStart, ROMEnd)
+                RunTask("Write", "Bin", ROMStart, ROMEnd)
             End If
         End If
     End Sub
 
     Private Sub btnWriteCal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWriteCal.Click
-        If OpenFile("cal") AndAlso ValidateFileContents("CAL") Then WriteDevice("Cal", CALStart, CALEnd)
+        If OpenFile("cal") AndAlso ValidateFileContents("CAL") Then RunTask("Write", "Cal", CALStart, CALEnd)
     End Sub
 
     ''' <summary>
-    ''' While a task runs only Cancel is live; afterwards SetUserTaskButtons sets the buttons back.
+    ''' Reads the range into DumpBin (Task "Read") or writes WriteBin over it (Task "Write") with
+    ''' chatter stopped; True when all of it went through. While it runs only Cancel is live, and
+    ''' afterwards SetUserTaskButtons sets the buttons back.
     ''' </summary>
-    Private Sub StartTask(ByVal Task As String)
+    Function RunTask(ByVal Task As String, ByVal What As String, ByVal StartAddress As Long, ByVal EndAddress As Long) As Boolean
+        Dim Done As Boolean = False
         btnECMConnect.Enabled = False
         DataControl.Enabled = False
         btnCancel.Enabled = True
         lblECMRetries.Text = 0
-        lblStatus.Text = Task & "..."
-    End Sub
-
-    Private Sub EndTask(ByVal Done As Boolean, ByVal Task As String)
+        lblStatus.Text = Task & " " & What & "..."
+        DetailsBoxUpdate(Program, Task & " " & What & " From " & Hex(StartAddress) & " To " & Hex(EndAddress))
+        If OpenECMPort(False) AndAlso DisableChatter(False) Then
+            If Task = "Read" Then
+                ALDLGetBinData(StartAddress, EndAddress, DumpBin)
+                Done = BinaryRxd
+            Else
+                Done = WriteCalibration(StartAddress, EndAddress, What)
+            End If
+            If ChatterDisabled Then EnableChatter()
+        End If
         SetUserTaskButtons()
-        lblStatus.Text = Task & If(Done, " Complete", If(CancelTask, " Cancelled", " Failed"))
+        lblStatus.Text = Task & " " & What & If(Done, " Complete", If(CancelTask, " Cancelled", " Failed"))
         DetailsBoxUpdate(If(Done, Program, ErrorMsg), lblStatus.Text)
-    End Sub
-
-    ''' <summary>Reads the range into DumpBin; True when all of it arrived.</summary>
-    Function ReadDevice(ByVal What As String, ByVal StartAddress As Long, ByVal EndAddress As Long) As Boolean
-        StartTask("Reading " & What)
-        DetailsBoxUpdate(Program, "Reading " & What & " From " & Hex(StartAddress) & " To " & Hex(EndAddress))
-        BinaryRxd = False
-        If OpenECMPort(False) AndAlso DisableChatter(False) Then
-            ALDLGetBinData(StartAddress, EndAddress, DumpBin)
-            If ChatterDisabled Then EnableChatter()
-        End If
-        EndTask(BinaryRxd, "Read " & What)
-        Return BinaryRxd
-    End Function
-
-    ''' <summary>Writes WriteBin over the range; True when every block was acknowledged.</summary>
-    Function WriteDevice(ByVal What As String, ByVal StartAddress As Long, ByVal EndAddress As Long) As Boolean
-        StartTask("Writing " & What)
-        BinaryWritten = False
-        If OpenECMPort(False) AndAlso DisableChatter(False) Then
-            WriteCalibration(StartAddress, EndAddress, What)
-            If ChatterDisabled Then EnableChatter()
-        End If
-        EndTask(BinaryWritten, "Write " & What)
-        Return BinaryWritten
+        Return Done
     End Function
 
     ''' <summary>

@@ -1,5 +1,7 @@
 ''' <summary>The frame rules of the serial link, with the test as the device on the line.</summary>
 Public Class LinkTests
+    Private Shared ReadOnly Settings As WindowsApplication1.My.MySettings = WindowsApplication1.My.MySettings.Default
+
     Private Shared Sub Wire(ByVal Line As StandIn, ByVal ParamArray Bytes() As Byte)
         Line.Say(Bytes)
         UI.Pause(20)
@@ -18,8 +20,7 @@ Public Class LinkTests
     Public Sub FramesAreAssembledAcrossReadsAndABadSumIsNotDelivered()
         Using Line As New StandIn(Nothing)
             UI.Run(Sub()
-                       Dim Main = UI.NewMainWindow()
-                       WindowsApplication1.My.MySettings.Default.ECMComPort = Line.Folder & "/prog"
+                       Dim Main = Line.Attach()
                        Assert.True(Main.OpenECMPort(False))
                        WindowsApplication1.RxFrameReady = False
                        Wire(Line, &HF4, &H58)
@@ -39,9 +40,7 @@ Public Class LinkTests
     Public Sub TheEchoOfTheSentFrameIsDropped()
         Using Line As New StandIn(Nothing)
             UI.Run(Sub()
-                       Dim Main = UI.NewMainWindow()
-                       Dim Settings = WindowsApplication1.My.MySettings.Default
-                       Settings.ECMComPort = Line.Folder & "/prog"
+                       Dim Main = Line.Attach()
                        Main.OpenECMPort(False)
                        Dim Sent As Boolean
                        Dim Request() As Byte = {&HF4, &H56, &H8, &HAE}
@@ -67,18 +66,15 @@ Public Class LinkTests
     Public Sub WithDetectHeartBeatFramesGoOutOnlyAfterTheHeartbeat()
         Using Ecm As New StandIn(Images.OSE12P(), "--base", "8000", "--echo", "--heartbeat")
             UI.Run(Sub()
-                       Dim Main = UI.NewMainWindow()
-                       WindowsApplication1.My.MySettings.Default.ECMComPort = Ecm.Folder & "/prog"
-                       WindowsApplication1.My.MySettings.Default.DetectHeartBeat = True
+                       Dim Main = Ecm.Attach()
+                       Settings.DetectHeartBeat = True
                        Main.btnECMConnect.PerformClick()
                        Assert.Equal("$12 OSE Pro  ECM 01-00-02", Main.lblStatus.Text)
                    End Sub)
         End Using
         Using Line As New StandIn(Nothing)
             UI.Run(Sub()
-                       Dim Main = UI.NewMainWindow()
-                       Dim Settings = WindowsApplication1.My.MySettings.Default
-                       Settings.ECMComPort = Line.Folder & "/prog"
+                       Dim Main = Line.Attach()
                        Settings.DetectHeartBeat = True
                        Settings.HeartBeatTimeOut = 20
                        Main.OpenECMPort(False)

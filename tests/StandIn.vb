@@ -31,10 +31,16 @@ Public Class StandIn
         WindowsApplication1.My.MySettings.Default.ECMComPort = Folder & "/prog"
     End Sub
 
-    ''' <summary>On the windows' thread: a new main window connected to this line.</summary>
-    Public Function Connect(Optional ByVal DeviceID As String = "F4") As WindowsApplication1.frmMain
+    ''' <summary>On the windows' thread: a new main window whose port is this line.</summary>
+    Public Function Attach() As WindowsApplication1.frmMain
         Dim Main = UI.NewMainWindow()
         WindowsApplication1.My.MySettings.Default.ECMComPort = Folder & "/prog"
+        Return Main
+    End Function
+
+    ''' <summary>On the windows' thread: a new main window connected to this line.</summary>
+    Public Function Connect(Optional ByVal DeviceID As String = "F4") As WindowsApplication1.frmMain
+        Dim Main = Attach()
         WindowsApplication1.My.MySettings.Default.DeviceID = DeviceID
         Main.btnECMConnect.PerformClick()
         Return Main

@@ -155,8 +155,7 @@ Public Class ToolWindowTests
     Public Sub TheLoggerPassesOverAnAnswerToAnotherCommand()
         Using Line As New StandIn(Nothing)
             UI.Run(Sub()
-                       Dim Main = UI.NewMainWindow()
-                       Settings.ECMComPort = Line.Folder & "/prog"
+                       Dim Main = Line.Attach()
                        Settings.IgnoreEcho = False
                        Settings.ECMCommRetries = 1
                        Settings.DeviceID = "F2"
@@ -175,8 +174,7 @@ Public Class ToolWindowTests
     Public Sub SendFrameShowsTheAnswerATimeoutAndRefusesAShortLength()
         Using Ecm As New StandIn(Images.OSE12P(), "--base", "8000", "--echo")
             UI.Run(Sub()
-                       Dim Main = UI.NewMainWindow()
-                       Settings.ECMComPort = Ecm.Folder & "/prog"
+                       Dim Main = Ecm.Attach()
                        Settings.ECMCommRetries = 1
                        Main.SendALDLFrameToolStripMenuItem.PerformClick()
                        Dim Sender = WindowsApplication1.My.MyProject.Forms.frmSendALDLFrame
@@ -200,8 +198,7 @@ Public Class ToolWindowTests
     Public Sub RecurringAndBCMChatterSendsRepeat()
         Using Ecm As New StandIn(Images.OSE12P(), "--base", "8000", "--echo")
             UI.Run(Sub()
-                       Dim Main = UI.NewMainWindow()
-                       Settings.ECMComPort = Ecm.Folder & "/prog"
+                       Dim Main = Ecm.Attach()
                        Main.SendALDLFrameToolStripMenuItem.PerformClick()
                        Dim Sender = WindowsApplication1.My.MyProject.Forms.frmSendALDLFrame
                        Sender.txtFrame.Text = "F4,56,08,AE"
@@ -228,8 +225,7 @@ Public Class ToolWindowTests
     Public Sub ListenShowsTheChatterUntilStopped()
         Using Ecm As New StandIn(Images.OSE12P(), "--base", "8000", "--chatter")
             UI.Run(Sub()
-                       Dim Main = UI.NewMainWindow()
-                       Settings.ECMComPort = Ecm.Folder & "/prog"
+                       Dim Main = Ecm.Attach()
                        Main.SendALDLFrameToolStripMenuItem.PerformClick()
                        Dim Sender = WindowsApplication1.My.MyProject.Forms.frmSendALDLFrame
                        UI.After(1000, Sub() Sender.btnListenChatter.PerformClick())
@@ -245,8 +241,7 @@ Public Class ToolWindowTests
     Public Sub ListeningReportsAFrameWithABadChecksum()
         Using Line As New StandIn(Nothing)
             UI.Run(Sub()
-                       Dim Main = UI.NewMainWindow()
-                       Settings.ECMComPort = Line.Folder & "/prog"
+                       Dim Main = Line.Attach()
                        Settings.ECMCommRetries = 1
                        Main.SendALDLFrameToolStripMenuItem.PerformClick()
                        Dim Sender = WindowsApplication1.My.MyProject.Forms.frmSendALDLFrame
