@@ -165,7 +165,6 @@ Public Class frmMain
         frmFlexLookup.Show()
     End Sub
 
-
     Private Sub MigrateOSECalToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MigrateOSECalToolStripMenuItem.Click
         frmMigrateOSECal.Show()
     End Sub
