@@ -60,6 +60,8 @@ Public Class FileToolTests
                    Flex.txtXAxisMax.Text = "150"
                    Validate(Flex.txtXAxisMax)
                    Flex.chbPinInvert.CheckState = CheckState.Checked
+                   Flex.chbActiveDuringRun.CheckState = CheckState.Checked
+                   Flex.chbDigitalOnOff.CheckState = CheckState.Checked
                    UI.Answer(Files & "/saved.cal")
                    Flex.btnSaveCal.PerformClick()
                    UI.Answer(Files & "/flex.xdf", Files & "/saved.xdf")
@@ -71,12 +73,32 @@ Public Class FileToolTests
         Dim Saved() As Byte = File.ReadAllBytes(Files & "/saved.cal")
         Dim PageB As Integer = 4604 + 169
         Assert.Equal(Enumerable.Range(0, 6912).Where(Function(i) Saved(i) <> Cal(i)), {PageB + 1, PageB + 3, PageB + 12})
-        Assert.Equal(New Byte() {&HDF, 150, 1}, {Saved(PageB + 1), Saved(PageB + 3), Saved(PageB + 12)})
+        Assert.Equal(New Byte() {&HDF, 150, 7}, {Saved(PageB + 1), Saved(PageB + 3), Saved(PageB + 12)})
         Dim Xdf As String = File.ReadAllText(Files & "/saved.xdf")
         Assert.Contains("<title>Flex - Flexible Lookup Table B - Duty Cycle vs TPS and KPH</title>", Xdf)
         Assert.Contains("<units>KPH</units>", Xdf)
         Assert.Contains("<LABEL index=""8""value=""150""/>", Xdf)
         Assert.Contains("<LABEL index=""16""value=""100""/>", Xdf)
+    End Sub
+
+    <Fact>
+    Public Sub FlexEditorLoadsAn11PCalWithItsOnePage()
+        Dim Files As String = Folder()
+        Dim Cal() As Byte = Images.Filler(&H8000)
+        Images.Put(Cal, &H7FF0, "OSE11Pro Cal ", 1, 0, 4)
+        Images.Put(Cal, 31492, "", 2, 3, 40, 200, 1, &H99, 0, 255, 0, 216, 240, 0, 0)
+        File.WriteAllBytes(Files & "/11p.cal", Cal)
+        UI.Run(Sub()
+                   UI.NewMainWindow().FlexibleLookupEditorToolStripMenuItem.PerformClick()
+                   Dim Flex = WindowsApplication1.My.MyProject.Forms.frmFlexLookup
+                   UI.Answer(Files & "/11p.cal")
+                   Flex.btnLoadCal.PerformClick()
+                   Assert.True(Flex.rdFlexA.Checked)
+                   Assert.False(Flex.rdFlexB.Enabled)
+                   Assert.Equal("RPM", Flex.cbbXAxisVariable.SelectedItem)
+                   Assert.Equal("TPS", Flex.cbbYAxisVariable.SelectedItem)
+                   Assert.Equal("A4", Flex.lblFlexPinAssign.Text)
+               End Sub)
     End Sub
 
     <Fact>
@@ -188,6 +210,20 @@ Public Class FileToolTests
                    Patch.btnPatchBin.PerformClick()
                    Assert.Equal(Status, Patch.lblStatus.Text)
                    Assert.Equal({"Open Bin File", "Error"}, UI.Asked)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PatchNVRAMRefusesABinOfTheWrongSize()
+        Dim Files As String = Folder()
+        File.WriteAllBytes(Files & "/small.bin", PatchableBin().Take(&H10000).ToArray())
+        UI.Run(Sub()
+                   UI.NewMainWindow().PatchNVRAMToolStripMenuItem.PerformClick()
+                   Dim Patch = WindowsApplication1.My.MyProject.Forms.frmPatchNVRAM
+                   UI.Answer(Files & "/small.bin", DialogResult.OK)
+                   Patch.btnLoadBin.PerformClick()
+                   Assert.Equal({"Open Bin File", "File Size Error"}, UI.Asked)
+                   Assert.Equal("No File Loaded", Patch.lblFileName.Text)
                End Sub)
     End Sub
 
