@@ -317,7 +317,7 @@ Module ALDLLink
     ''' Writes WriteBin over StartAddress..EndAddress inclusive, block by block in the write modes
     ''' as UseHighSpeedWrite says, each block acknowledged with &amp;HAA, resent and falling back as
     ''' the reads do. A flash PCM writes with the modes of InitVXYKalReadWriteModes, gets its
-    ''' checksum fixed in WriteBin first with FlashAutoCSFix, and has the range erased first with
+    ''' checksum fixed in WriteBin first with FlashAutoCSFix when a bin is written, and has the range erased first with
     ''' EraseBeforeWrite. Sets and returns BinaryWritten.
     ''' </summary>
     Function WriteCalibration(ByVal StartAddress As Long, ByVal EndAddress As Long, ByVal What As String) As Boolean
@@ -331,7 +331,7 @@ Module ALDLLink
         CancelTask = False
         If FlashBasedPCM Then
             InitVXYKalReadWriteModes()
-            If My.Settings.FlashAutoCSFix Then FixCheckSum()
+            If My.Settings.FlashAutoCSFix And What = "Bin" Then FixCheckSum()
             If My.Settings.EraseBeforeWrite AndAlso Not EraseFlash(StartAddress, EndAddress) Then Return False
         End If
         Do While Address <= EndAddress And Not CancelTask

@@ -877,7 +877,7 @@ Public Class frmFlexLookup
         '* Take New XAxisMax Value And Write It To The Buffer 
         If txtXAxisMax.Text <> "" And txtXAxisMax.Text <> "-" Then
             If Double.Parse(txtXAxisMax.Text) > Double.Parse(txtXAxisMin.Text) Then
-                Dim XAxisMaxByte As Byte
+                Dim XAxisMaxByte As Byte = CalBuffer(PageNumber * 169 + AddressOffset + 3)
                 DeCalcMinMax(cbbXAxisVariable.SelectedItem, txtXAxisMax.Text, XAxisMaxByte)
                 ' Byte 3 of the page holds the X maximum.
                 CalBuffer(PageNumber * 169 + AddressOffset + 3) = XAxisMaxByte
@@ -896,7 +896,7 @@ Public Class frmFlexLookup
         '* Take New XAxisMin Value And Write It To The Buffer
         If txtXAxisMin.Text <> "" And txtXAxisMin.Text <> "-" Then
             If Double.Parse(txtXAxisMax.Text) > Double.Parse(txtXAxisMin.Text) Then
-                Dim XAxisMinByte As Byte
+                Dim XAxisMinByte As Byte = CalBuffer(PageNumber * 169 + AddressOffset + 2)
                 DeCalcMinMax(cbbXAxisVariable.SelectedItem, txtXAxisMin.Text, XAxisMinByte)
                 ' Byte 2 of the page holds the X minimum.
                 CalBuffer(PageNumber * 169 + AddressOffset + 2) = XAxisMinByte
@@ -961,7 +961,7 @@ Public Class frmFlexLookup
     Private Sub txtYAxisMax_Validated(ByVal sender As Object, ByVal e As EventArgs) Handles txtYAxisMax.Validated
         If txtYAxisMax.Text <> "" And txtYAxisMax.Text <> "-" Then
             If Double.Parse(txtYAxisMax.Text) > Double.Parse(txtYAxisMin.Text) Then
-                Dim YAxisMaxByte As Byte
+                Dim YAxisMaxByte As Byte = CalBuffer(PageNumber * 169 + AddressOffset + 7)
                 DeCalcMinMax(cbbYAxisVariable.SelectedItem, txtYAxisMax.Text, YAxisMaxByte)
                 ' Byte 7 of the page holds the Y maximum.
                 CalBuffer(PageNumber * 169 + AddressOffset + 7) = YAxisMaxByte
@@ -976,7 +976,7 @@ Public Class frmFlexLookup
         '* Write Y Axis Minimum Values Back To The Calibration Buffer
         If txtYAxisMin.Text <> "" And txtYAxisMin.Text <> "-" Then
             If Double.Parse(txtYAxisMax.Text) > Double.Parse(txtYAxisMin.Text) Then
-                Dim YAxisMinByte As Byte
+                Dim YAxisMinByte As Byte = CalBuffer(PageNumber * 169 + AddressOffset + 6)
                 DeCalcMinMax(cbbYAxisVariable.SelectedItem, txtYAxisMin.Text, YAxisMinByte)
                 ' Byte 6 of the page holds the Y minimum.
                 CalBuffer(PageNumber * 169 + AddressOffset + 6) = YAxisMinByte
@@ -1240,78 +1240,78 @@ Public Class frmFlexLookup
                                         End If
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "0" & ControlChars.Quote) = True Then     'Enter The ZeroEntry
                                         If IsXAxisMinMaxEntry = True Then
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "0" & ControlChars.Quote & "value=" & ControlChars.Quote & XMin(TypeIydx) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "0" & ControlChars.Quote & " value=" & ControlChars.Quote & XMin(TypeIydx) & ControlChars.Quote & "/>"
                                         Else
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "0" & ControlChars.Quote & "value=" & ControlChars.Quote & YMin(TypeIydx) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "0" & ControlChars.Quote & " value=" & ControlChars.Quote & YMin(TypeIydx) & ControlChars.Quote & "/>"
                                         End If
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "1" & ControlChars.Quote) = True Then     'Enter ValueEntry - 1
                                         If IsXAxisMinMaxEntry = True Then       'XAxis Section
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "1" & ControlChars.Quote & "value=" & ControlChars.Quote & Math.Round(XDigit * 1 + XMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "1" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(XDigit * 1 + XMin(TypeIydx), 1) & ControlChars.Quote & "/>"
                                         Else                                    'YAxis Section
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "1" & ControlChars.Quote & "value=" & ControlChars.Quote & Math.Round(YDigit * 1 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "1" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 1 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
                                         End If
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "2" & ControlChars.Quote) = True Then     'Enter ValueEntry - 2
                                         If IsXAxisMinMaxEntry = True Then
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "2" & ControlChars.Quote & "value=" & ControlChars.Quote & Math.Round(XDigit * 2 + XMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "2" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(XDigit * 2 + XMin(TypeIydx), 1) & ControlChars.Quote & "/>"
                                         Else
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "2" & ControlChars.Quote & "value=" & ControlChars.Quote & Math.Round(YDigit * 2 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "2" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 2 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
                                         End If
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "3" & ControlChars.Quote) = True Then     'Enter ValueEntry - 3 
                                         If IsXAxisMinMaxEntry = True Then
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "3" & ControlChars.Quote & "value=" & ControlChars.Quote & Math.Round(XDigit * 3 + XMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "3" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(XDigit * 3 + XMin(TypeIydx), 1) & ControlChars.Quote & "/>"
                                         Else
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "3" & ControlChars.Quote & "value=" & ControlChars.Quote & Math.Round(YDigit * 3 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "3" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 3 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
                                         End If
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "4" & ControlChars.Quote) = True Then     'Enter ValueEntry - 4
                                         If IsXAxisMinMaxEntry = True Then
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "4" & ControlChars.Quote & "value=" & ControlChars.Quote & Math.Round(XDigit * 4 + XMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "4" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(XDigit * 4 + XMin(TypeIydx), 1) & ControlChars.Quote & "/>"
                                         Else
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "4" & ControlChars.Quote & "value=" & ControlChars.Quote & Math.Round(YDigit * 4 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "4" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 4 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
                                         End If
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "5" & ControlChars.Quote) = True Then     'Enter ValueEntry - 5
                                         If IsXAxisMinMaxEntry = True Then
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "5" & ControlChars.Quote & "value=" & ControlChars.Quote & Math.Round(XDigit * 5 + XMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "5" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(XDigit * 5 + XMin(TypeIydx), 1) & ControlChars.Quote & "/>"
                                         Else
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "5" & ControlChars.Quote & "value=" & ControlChars.Quote & Math.Round(YDigit * 5 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "5" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 5 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
                                         End If
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "6" & ControlChars.Quote) = True Then     'Enter ValueEntry - 6
                                         If IsXAxisMinMaxEntry = True Then
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "6" & ControlChars.Quote & "value=" & ControlChars.Quote & Math.Round(XDigit * 6 + XMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "6" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(XDigit * 6 + XMin(TypeIydx), 1) & ControlChars.Quote & "/>"
                                         Else
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "6" & ControlChars.Quote & "value=" & ControlChars.Quote & Math.Round(YDigit * 6 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "6" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 6 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
                                         End If
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "7" & ControlChars.Quote) = True Then     'Enter ValueEntry - 7
                                         If IsXAxisMinMaxEntry = True Then
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "7" & ControlChars.Quote & "value=" & ControlChars.Quote & Math.Round(XDigit * 7 + XMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "7" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(XDigit * 7 + XMin(TypeIydx), 1) & ControlChars.Quote & "/>"
                                         Else
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "7" & ControlChars.Quote & "value=" & ControlChars.Quote & Math.Round(YDigit * 7 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "7" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 7 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
                                         End If
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "8" & ControlChars.Quote) = True Then     'Enter MaxEntry For  XAxis, ValueEntry - 8 For YAxis
                                         ' Index 8 is the last X label, so X gets its max here
                                         ' while Y continues with step 8.
                                         If IsXAxisMinMaxEntry = True Then
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "8" & ControlChars.Quote & "value=" & ControlChars.Quote & XMax(TypeIydx) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "8" & ControlChars.Quote & " value=" & ControlChars.Quote & XMax(TypeIydx) & ControlChars.Quote & "/>"
                                         Else
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "8" & ControlChars.Quote & "value=" & ControlChars.Quote & Math.Round(YDigit * 8 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "8" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 8 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
                                         End If
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "9" & ControlChars.Quote) = True Then     'Enter ValueEntry - 9
-                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "9" & ControlChars.Quote & "value=" & ControlChars.Quote & Math.Round(YDigit * 9 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "9" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 9 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "10" & ControlChars.Quote) = True Then     'Enter ValueEntry - 10
-                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "10" & ControlChars.Quote & "value=" & ControlChars.Quote & Math.Round(YDigit * 10 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "10" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 10 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "11" & ControlChars.Quote) = True Then     'Enter ValueEntry - 11
-                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "11" & ControlChars.Quote & "value=" & ControlChars.Quote & Math.Round(YDigit * 11 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "11" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 11 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "12" & ControlChars.Quote) = True Then     'Enter ValueEntry - 12
-                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "12" & ControlChars.Quote & "value=" & ControlChars.Quote & Math.Round(YDigit * 12 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "12" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 12 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "13" & ControlChars.Quote) = True Then     'Enter ValueEntry - 13
-                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "13" & ControlChars.Quote & "value=" & ControlChars.Quote & Math.Round(YDigit * 13 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "13" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 13 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "14" & ControlChars.Quote) = True Then     'Enter ValueEntry - 14
-                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "14" & ControlChars.Quote & "value=" & ControlChars.Quote & Math.Round(YDigit * 14 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "14" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 14 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "15" & ControlChars.Quote) = True Then     'Enter ValueEntry - 15
-                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "15" & ControlChars.Quote & "value=" & ControlChars.Quote & Math.Round(YDigit * 15 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "15" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 15 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "16" & ControlChars.Quote) = True Then     'Enter ValueEntry - 16
                                         ' The last Y label takes the max unrounded so the top cell
                                         ' keeps the exact value.
-                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "16" & ControlChars.Quote & "value=" & ControlChars.Quote & YMax(TypeIydx) & ControlChars.Quote & "/>"
+                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "16" & ControlChars.Quote & " value=" & ControlChars.Quote & YMax(TypeIydx) & ControlChars.Quote & "/>"
                                     End If
                                     XDFOutput += ParsedLine & vbNewLine
                                 Loop

@@ -105,9 +105,9 @@ Public Class frmMain
         BinWriteEnd = 0
         If OpenECMPort(True) AndAlso DisableChatter(False) Then
             FindOSEDevice()
-            If DeviceCodeID_str = "Unknown ECM/PCM" And My.Settings.DetectKalmaker Then FindKalmakerDevice()
-            If DeviceCodeID_str = "Unknown ECM/PCM" And My.Settings.DetectRTFactoryDevices Then FindRTFactoryDevice()
-            If DeviceCodeID_str = "Unknown ECM/PCM" And My.Settings.DetectFactory Then FindFactoryDevice()
+            If DeviceCodeID_str = "Unknown ECM/PCM" And My.Settings.DetectKalmaker Then DeviceVersion = "" : FindKalmakerDevice()
+            If DeviceCodeID_str = "Unknown ECM/PCM" And My.Settings.DetectRTFactoryDevices Then DeviceVersion = "" : FindRTFactoryDevice()
+            If DeviceCodeID_str = "Unknown ECM/PCM" And My.Settings.DetectFactory Then DeviceVersion = "" : FindFactoryDevice()
             If ChatterDisabled Then EnableChatter()
         End If
         If DeviceCodeID_str = "Nothing Connected" Then
@@ -224,6 +224,7 @@ Public Class frmMain
     ''' </summary>
     Function RunTask(ByVal Task As String, ByVal What As String, ByVal StartAddress As Long, ByVal EndAddress As Long) As Boolean
         Dim Done As Boolean = False
+        CancelTask = False
         btnECMConnect.Enabled = False
         DataControl.Enabled = False
         btnCancel.Enabled = True

@@ -71,6 +71,10 @@ Public Class frmPatchNVRAM
 
     Private Sub btnPatchBin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPatchBin.Click
 
+        If Not BinLoaded Then
+            lblStatus.Text = "No File Loaded"
+            Exit Sub
+        End If
         ' Checks run in this order and stop at the first failure. Its message stays in lblStatus,
         ' and the pass box shows only if all seven succeed.
         If BlankCheck() Then

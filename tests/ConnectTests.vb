@@ -43,7 +43,7 @@ Public Class ConnectTests
         Using Ecm As New StandIn(Images.FlashVY(), "--echo", "--locked", "--id", "F7")
             UI.Run(Sub()
                        Dim Main = Ecm.Connect("F7")
-                       Assert.StartsWith("VY Flash PCM", Main.lblStatus.Text)
+                       Assert.Equal("VY Flash PCM ", Main.lblStatus.Text)
                        Assert.True(WindowsApplication1.UnlockedFlashPCM)
                        Assert.Equal("92118B", WindowsApplication1.DeviceCodeBase)
                        Assert.Equal("6H8VYK69L12345678", WindowsApplication1.DeviceVIN)

@@ -77,8 +77,8 @@ Public Class FileToolTests
         Dim Xdf As String = File.ReadAllText(Files & "/saved.xdf")
         Assert.Contains("<title>Flex - Flexible Lookup Table B - Duty Cycle vs TPS and KPH</title>", Xdf)
         Assert.Contains("<units>KPH</units>", Xdf)
-        Assert.Contains("<LABEL index=""8""value=""150""/>", Xdf)
-        Assert.Contains("<LABEL index=""16""value=""100""/>", Xdf)
+        Assert.Contains("<LABEL index=""8"" value=""150""/>", Xdf)
+        Assert.Contains("<LABEL index=""16"" value=""100""/>", Xdf)
     End Sub
 
     <Fact>
@@ -102,7 +102,7 @@ Public Class FileToolTests
     End Sub
 
     <Fact>
-    Public Sub FlexEditorRefusesAnUnknownVersionAndAMinAboveTheMax()
+    Public Sub FlexEditorRefusesAnUnknownVersionAMinAboveTheMaxAndAMaxPastTheByte()
         Dim Files As String = Folder()
         File.WriteAllBytes(Files & "/new.cal", FlexCal(2, 0, 0))
         File.WriteAllBytes(Files & "/flex.cal", FlexCal(1, 0, 2))
@@ -118,6 +118,11 @@ Public Class FileToolTests
                    Flex.txtXAxisMin.Text = "6000"
                    Validate(Flex.txtXAxisMin)
                    Assert.Equal(40, CType(Field(Flex, "CalBuffer"), Byte())(4604 + 2))
+                   UI.Answer(DialogResult.OK)
+                   Flex.txtXAxisMax.Text = "7000"
+                   Validate(Flex.txtXAxisMax)
+                   Assert.Equal("Invalid Data", UI.Asked.Last())
+                   Assert.Equal(200, CType(Field(Flex, "CalBuffer"), Byte())(4604 + 3))
                    Assert.Empty(UI.Unexpected)
                End Sub)
     End Sub
@@ -217,13 +222,19 @@ Public Class FileToolTests
     Public Sub PatchNVRAMRefusesABinOfTheWrongSize()
         Dim Files As String = Folder()
         File.WriteAllBytes(Files & "/small.bin", PatchableBin().Take(&H10000).ToArray())
+        File.WriteAllBytes(Files & "/nvram.bin", PatchableBin())
         UI.Run(Sub()
                    UI.NewMainWindow().PatchNVRAMToolStripMenuItem.PerformClick()
                    Dim Patch = WindowsApplication1.My.MyProject.Forms.frmPatchNVRAM
-                   UI.Answer(Files & "/small.bin", DialogResult.OK)
+                   UI.Answer(Files & "/nvram.bin", Files & "/small.bin", DialogResult.OK)
                    Patch.btnLoadBin.PerformClick()
-                   Assert.Equal({"Open Bin File", "File Size Error"}, UI.Asked)
+                   Patch.btnLoadBin.PerformClick()
+                   Assert.Equal({"Open Bin File", "Open Bin File", "File Size Error"}, UI.Asked)
                    Assert.Equal("No File Loaded", Patch.lblFileName.Text)
+                   ' The bin loaded before the refused one is not checked.
+                   Patch.btnPatchBin.PerformClick()
+                   Assert.Equal("No File Loaded", Patch.lblStatus.Text)
+                   Assert.Equal(3, UI.Asked.Count)
                End Sub)
     End Sub
 

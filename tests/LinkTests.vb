@@ -1,6 +1,5 @@
 ''' <summary>The frame rules of the serial link, with the test as the device on the line.</summary>
 Public Class LinkTests
-    Private Shared ReadOnly Settings As WindowsApplication1.My.MySettings = WindowsApplication1.My.MySettings.Default
 
     Private Shared Sub Wire(ByVal Line As StandIn, ByVal ParamArray Bytes() As Byte)
         Line.Say(Bytes)

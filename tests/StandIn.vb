@@ -28,7 +28,6 @@ Public Class StandIn
             Ecm = Process.Start(Start)
             Ecm.StandardError.ReadLine()
         End If
-        WindowsApplication1.My.MySettings.Default.ECMComPort = Folder & "/prog"
     End Sub
 
     ''' <summary>On the windows' thread: a new main window whose port is this line.</summary>

@@ -1,6 +1,5 @@
 ''' <summary>The link's tool windows, opened from the Tools menu, against the stand-in.</summary>
 Public Class ToolWindowTests
-    Private Shared ReadOnly Settings As WindowsApplication1.My.MySettings = WindowsApplication1.My.MySettings.Default
 
     Private Shared Function Logger() As Byte()
         Dim Image() As Byte = Images.Filler(&H10000)
@@ -40,6 +39,31 @@ Public Class ToolWindowTests
                 File.Delete("/dev/ttyUSB9")
             End Try
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub AMistakeInAWindowShowsItsMessageAndTheWindowStaysOpen()
+        UI.Run(Sub()
+                   Dim Main = UI.NewMainWindow()
+                   Main.PreferencesToolStripMenuItem.PerformClick()
+                   Dim Prefs = WindowsApplication1.My.MyProject.Forms.frmPreferences
+                   Prefs.txtECMCommRetries.Text = ""
+                   Dim Shown As String = Nothing
+                   UI.Answer(New Action(Of Form)(Sub(Dialog)
+                                                     Shown = Dialog.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Dialog)
+                                                     Dialog.DialogResult = DialogResult.OK
+                                                 End Sub))
+                   UI.Click(Prefs.OK_Button)
+                   UI.Pause(1000)
+                   Assert.Contains("Conversion from string """" to type 'Integer' is not valid", Shown)
+                   Assert.True(Prefs.Visible)
+                   Prefs.txtECMCommRetries.Text = "3"
+                   UI.Click(Prefs.OK_Button)
+                   UI.Pause(500)
+                   Assert.Equal(3, Settings.ECMCommRetries)
+                   Assert.False(Prefs.Visible)
+                   Assert.Empty(UI.Unexpected)
+               End Sub)
     End Sub
 
     <Fact>
@@ -135,6 +159,13 @@ Public Class ToolWindowTests
                        Assert.StartsWith("OSE Logger", Main.lblStatus.Text)
                        Main.ALDLLoggerConfigToolStripMenuItem.PerformClick()
                        Dim Clock = WindowsApplication1.My.MyProject.Forms.frmALDLLogger
+                       Clock.btnGetLoggerConfig.PerformClick()
+                       Assert.Equal(CStr(Date.Now.Year), Clock.txtYear.Text)
+                       ' An impossible date leaves the clock as it was.
+                       Clock.txtYear.Text = "2001"
+                       Clock.txtMonth.Text = "13"
+                       UI.Answer(DialogResult.OK)
+                       Clock.btnWriteLoggerConfig.PerformClick()
                        Clock.btnGetLoggerConfig.PerformClick()
                        Assert.Equal(CStr(Date.Now.Year), Clock.txtYear.Text)
                        Clock.txtYear.Text = "2001"

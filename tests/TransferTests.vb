@@ -1,6 +1,5 @@
 ''' <summary>The main window's read and write jobs and the ALDL editor, against the stand-in.</summary>
 Public Class TransferTests
-    Private Shared ReadOnly Settings As WindowsApplication1.My.MySettings = WindowsApplication1.My.MySettings.Default
 
     Private Shared Function Slice(ByVal Data() As Byte, ByVal Start As Integer, ByVal Count As Integer) As Byte()
         Return Data.Skip(Start).Take(Count).ToArray()
@@ -113,6 +112,10 @@ Public Class TransferTests
                        Assert.True(Main.btnGetBin.Enabled)
                        Assert.False(Main.btnCancel.Enabled)
                        Assert.Empty(UI.Unexpected)
+                       ' The next task is not cancelled.
+                       UI.Answer(Ecm.Folder & "/read.cal")
+                       Main.btnGetCal.PerformClick()
+                       Assert.Equal("Read Cal Complete", Main.lblStatus.Text)
                    End Sub)
         End Using
     End Sub
@@ -204,17 +207,18 @@ Public Class TransferTests
     End Sub
 
     <Fact>
-    Public Sub FlashWriteErasesFirstAndFixesTheCheckSum()
+    Public Sub FlashWriteErasesFirstAndFixesTheCheckSumOfABinOnly()
         Dim Image() As Byte = Images.FlashVY()
         Dim Cal() As Byte = Slice(Image, &H4000, &H4000)
         Cal(&H10) = &HFF
-        Cal(6) = Cal(6) Xor &H55
+        Dim Bin() As Byte = Image.Clone()
+        Bin(&H9000) = Bin(&H9000) Xor &H55
         Using Ecm As New StandIn(Image, "--echo", "--locked", "--id", "F7")
             File.WriteAllBytes(Ecm.Folder & "/new.cal", Cal)
+            File.WriteAllBytes(Ecm.Folder & "/badsum.bin", Bin)
             UI.Run(Sub()
                        Dim Main = Ecm.Connect("F7")
                        Settings.FlashAutoCSFix = True
-                       Array.Copy(Image, &H8000, WindowsApplication1.WriteBin, &H8000, &H18000)
                        UI.Answer(Ecm.Folder & "/new.cal")
                        Main.btnWriteCal.PerformClick()
                        Assert.Equal("Write Cal Complete", Main.lblStatus.Text)
@@ -222,6 +226,12 @@ Public Class TransferTests
             Dim Held() As Byte = File.ReadAllBytes(Ecm.SavedImage)
             Assert.Equal(&HFF, Held(&H4010))
             Assert.Equal(Slice(Image, &H4006, 2), Slice(Held, &H4006, 2))
+            UI.Run(Sub()
+                       UI.Answer(Ecm.Folder & "/badsum.bin", DialogResult.Yes)
+                       WindowsApplication1.My.MyProject.Forms.frmMain.btnWriteBin.PerformClick()
+                   End Sub)
+            Images.FixCheckSum(Bin, 0, &H8000, &H4006)
+            Assert.Equal(Bin, File.ReadAllBytes(Ecm.SavedImage))
         End Using
     End Sub
 End Class

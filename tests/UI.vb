@@ -16,7 +16,30 @@ Public Module UI
     Public ReadOnly Unexpected As New List(Of String)
     Public ReadOnly Asked As New List(Of String)
 
+    ''' <summary>The program's settings, once its windows' thread has started.</summary>
+    Friend ReadOnly Property Settings As WindowsApplication1.My.MySettings
+        Get
+            Start()
+            Return WindowsApplication1.My.MySettings.Default
+        End Get
+    End Property
+
+    Private Sub Start()
+        SyncLock Ready
+            If Pump Is Nothing Then
+                Dim T As New Thread(AddressOf PumpLoop)
+                T.SetApartmentState(ApartmentState.STA)
+                T.IsBackground = True
+                T.Start()
+                Ready.WaitOne()
+            End If
+        End SyncLock
+    End Sub
+
     Private Sub PumpLoop()
+        ' The program reads its settings first on its windows' thread, which ties their saving at
+        ' the end to that thread's My.Application.
+        Dim Settings = WindowsApplication1.My.MySettings.Default
         Pump = New Control()
         Pump.CreateControl()
         Dim Handle As IntPtr = Pump.Handle
@@ -64,15 +87,7 @@ Public Module UI
 
     ''' <summary>Runs the work on the windows' thread and passes back what it throws.</summary>
     Public Sub Run(ByVal Work As Action)
-        SyncLock Ready
-            If Pump Is Nothing Then
-                Dim T As New Thread(AddressOf PumpLoop)
-                T.SetApartmentState(ApartmentState.STA)
-                T.IsBackground = True
-                T.Start()
-                Ready.WaitOne()
-            End If
-        End SyncLock
+        Start()
         Dim Failure As Exception = Nothing
         Dim Done As IAsyncResult = Pump.BeginInvoke(New MethodInvoker(Sub()
                                                                            Try
@@ -103,6 +118,21 @@ Public Module UI
         Return WindowsApplication1.My.MyProject.Forms.frmMain
     End Function
 
+    ''' <summary>
+    ''' On the windows' thread: ends the program as its last window closes (My.Application's
+    ''' Shutdown) and starts it again with the settings it saved.
+    ''' </summary>
+    Public Function Restart() As WindowsApplication1.frmMain
+        For Each Window As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            Window.Dispose()
+        Next
+        GetType(Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase).GetMethod("OnShutdown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(WindowsApplication1.My.MyProject.Application, Nothing)
+        WindowsApplication1.My.MySettings.Default.Reload()
+        WindowsApplication1.My.MyProject.Forms.frmMain = Nothing
+        WindowsApplication1.My.MyProject.Forms.frmMain.Show()
+        Return WindowsApplication1.My.MyProject.Forms.frmMain
+    End Function
+
     ''' <summary>On the windows' thread: runs the action once, after the time given.</summary>
     Public Sub After(ByVal Milliseconds As Integer, ByVal Action As Action)
         Dim Once As New System.Windows.Forms.Timer() With {.Interval = Milliseconds}
@@ -111,6 +141,20 @@ Public Module UI
                                   Action()
                               End Sub
         Once.Start()
+    End Sub
+
+    ''' <summary>
+    ''' On the windows' thread: clicks the button as the mouse does, through the message loop, so
+    ''' that what the click throws goes where a user's click sends it. Mono's own message queue
+    ''' carries the click.
+    ''' </summary>
+    Public Sub Click(ByVal Button As Control)
+        Dim Queue As Type = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI")
+        Dim Message As Type = GetType(Control).Assembly.GetType("System.Windows.Forms.Msg")
+        Dim Post As Reflection.MethodInfo = Queue.GetMethod("PostMessage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static, Nothing, {GetType(IntPtr), Message, GetType(IntPtr), GetType(IntPtr)}, Nothing)
+        For Each Code As Integer In {&H201, &H202}
+            Post.Invoke(Nothing, {Button.Handle, [Enum].ToObject(Message, Code), New IntPtr(If(Code = &H201, 1, 0)), New IntPtr(5 + (5 << 16))})
+        Next
     End Sub
 
     ''' <summary>Lets the windows' thread handle its messages for a while.</summary>

@@ -163,7 +163,11 @@ Module Program
                 Dim Now As DateTime = DateTime.Now + ClockOffset
                 Send(New Byte() {Id, LenBase + 8, Mode, Now.Year >> 8, Now.Year And &HFF, Now.Month, Now.Day, Now.Hour, Now.Minute, Now.Second})
             Case &H21
-                ClockOffset = New DateTime(F(3) * 256 + F(4), F(5), F(6), F(7), F(8), F(9)) - DateTime.Now
+                ' An impossible date leaves the clock as it was.
+                Try
+                    ClockOffset = New DateTime(F(3) * 256 + F(4), F(5), F(6), F(7), F(8), F(9)) - DateTime.Now
+                Catch ex As ArgumentOutOfRangeException
+                End Try
                 Send(New Byte() {Id, LenBase + 1, Mode})
         End Select
     End Sub
