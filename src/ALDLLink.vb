@@ -316,8 +316,8 @@ Module ALDLLink
     ''' <summary>
     ''' Writes WriteBin over StartAddress..EndAddress inclusive, block by block in the write modes
     ''' as UseHighSpeedWrite says, each block acknowledged with &amp;HAA, resent and falling back as
-    ''' the reads do. A flash PCM writes with the modes of InitVXYKalReadWriteModes, gets its
-    ''' checksum fixed in WriteBin first with FlashAutoCSFix when a bin is written, and has the range erased first with
+    ''' the reads do. A flash PCM writes with the modes of InitVXYKalReadWriteModes, gets a bin's
+    ''' checksum fixed in WriteBin first with FlashAutoCSFix, and has the range erased first with
     ''' EraseBeforeWrite. Sets and returns BinaryWritten.
     ''' </summary>
     Function WriteCalibration(ByVal StartAddress As Long, ByVal EndAddress As Long, ByVal What As String) As Boolean

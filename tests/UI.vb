@@ -39,7 +39,7 @@ Public Module UI
     Private Sub PumpLoop()
         ' The program reads its settings first on its windows' thread, which ties their saving at
         ' the end to that thread's My.Application.
-        Dim Settings = WindowsApplication1.My.MySettings.Default
+        Dim FirstRead As WindowsApplication1.My.MySettings = WindowsApplication1.My.MySettings.Default
         Pump = New Control()
         Pump.CreateControl()
         Dim Handle As IntPtr = Pump.Handle
