@@ -1556,7 +1556,7 @@ Module ProgramFunctions
             End If
             If DeviceCodeID_str.Contains("Flash PCM") Then
                 'flash device validate
-                If DeviceCodeBase <> FileType And CheckWhat = "CAL" Or CheckWhat = "Cal" Then
+                If DeviceCodeBase <> FileType And (CheckWhat = "CAL" Or CheckWhat = "Cal") Then
                     DetailsBoxUpdate("Yellow", "Selected Device File " & FileType & " Does Not Match Connected Device " & DeviceCodeBase)
                     MsgBox("Calibration Does Not Match The Connected Device" & vbNewLine & "Device = " & DeviceCodeBase & " , File = " & FileType, MsgBoxStyle.Critical, "File Error")
                 ElseIf DeviceCodeBase <> FileType Then
@@ -1578,7 +1578,7 @@ Module ProgramFunctions
                 DetailsBoxUpdate("Yellow", "File Validated")
                 FileValidate = True
             ElseIf FileID <> DeviceCodeID Then
-                If FileType.StartsWith("0SE") Or FileType.StartsWith("NDS") Then
+                If FileType.StartsWith("OSE") Or FileType.StartsWith("NDS") Then
                 Else
                     FileType = "Unknown"
                 End If

@@ -61,8 +61,8 @@ Partial Public Class frmALDLEditor
         frmBusy.Left = Me.Left + 100
         frmBusy.Top = Me.Top + 100
         frmBusy.Show()
-        ' If chatter cannot be disabled, no read is attempted and no message is shown. The buttons
-        ' and busy window are still reset below.
+        ' If chatter cannot be disabled, no read is attempted and no message is shown. Get and the
+        ' busy window are still reset below; Write comes back only with a received calibration.
         If DisableChatter(False) = True Then
             DetailsBoxUpdate("Blue", "Getting ALDL Calibration From ECM...")
             ALDLGetBinData(ALDLStart, ALDLEnd, ALDLBuffer)
@@ -86,7 +86,6 @@ Partial Public Class frmALDLEditor
             End If
         End If
         btnGetALDL.Enabled = True
-        btnWriteALDL.Enabled = True
         frmBusy.Close()
     End Sub
 

@@ -76,56 +76,59 @@ Public Class frmALDLLogger
 
         DetailsBoxUpdate("Blue", "Writing New Config To Logger...")
         frmMain.OpenECMPort(True)
-        RetryCounter = 0
-        While RetryCounter <= My.Settings.ECMCommRetries And Not CancelTask And GoodResponse = False
-            DetailsBoxUpdate("Green", "Writing Config")
-            RxFrameReady = False
+        Try
+            RetryCounter = 0
+            While RetryCounter <= My.Settings.ECMCommRetries And Not CancelTask And GoodResponse = False
+                DetailsBoxUpdate("Green", "Writing Config")
+                RxFrameReady = False
 
-            TxFrame(0) = Convert.ToInt32(My.Settings.DeviceID, 16)
-            TxFrame(1) = &H5D 'Scanner Command Mode (SCM)
-            TxFrame(2) = &H21 'Write
-            Dim RTC As Integer = Val(txtYear.Text)
-            ' On a little-endian machine Temp(1) is the high byte and Temp(0) the low, so the year
-            ' goes out high first, as it is read; 2000 sends 7 then 208. Years above 65535 lose
-            ' their upper bytes.
-            Dim Temp As Byte() = BitConverter.GetBytes(RTC)
-            TxFrame(3) = Temp(1)
-            TxFrame(4) = Temp(0)
-            ' Each field must convert to a whole number from 0 to 255 to fit one byte.
-            TxFrame(5) = txtMonth.Text
-            TxFrame(6) = txtDay.Text
-            TxFrame(7) = txtHours.Text
-            TxFrame(8) = txtMinutes.Text
-            TxFrame(9) = txtSeconds.Text
-            ALDLCheckSumTx(TxFrame)
-            ALDLTxFrame(TxFrame, FrameSent)
-            stopWatch.Reset()
-            stopWatch.Start() 'Start A New Watch for the Delay Loop
+                TxFrame(0) = Convert.ToInt32(My.Settings.DeviceID, 16)
+                TxFrame(1) = &H5D 'Scanner Command Mode (SCM)
+                TxFrame(2) = &H21 'Write
+                Dim RTC As Integer = Val(txtYear.Text)
+                ' On a little-endian machine Temp(1) is the high byte and Temp(0) the low, so the year
+                ' goes out high first, as it is read; 2000 sends 7 then 208. Years above 65535 lose
+                ' their upper bytes.
+                Dim Temp As Byte() = BitConverter.GetBytes(RTC)
+                TxFrame(3) = Temp(1)
+                TxFrame(4) = Temp(0)
+                ' Each field must convert to a whole number from 0 to 255 to fit one byte.
+                TxFrame(5) = txtMonth.Text
+                TxFrame(6) = txtDay.Text
+                TxFrame(7) = txtHours.Text
+                TxFrame(8) = txtMinutes.Text
+                TxFrame(9) = txtSeconds.Text
+                ALDLCheckSumTx(TxFrame)
+                ALDLTxFrame(TxFrame, FrameSent)
+                stopWatch.Reset()
+                stopWatch.Start() 'Start A New Watch for the Delay Loop
 
-            While (Not RxFrameReady And stopWatch.ElapsedMilliseconds <= My.Settings.ECMCommTimeout * 5)
-                Application.DoEvents() 'Loop until timer expires
-                System.Threading.Thread.Sleep(0) 'Loop until timer expires
-            End While
+                While (Not RxFrameReady And stopWatch.ElapsedMilliseconds <= My.Settings.ECMCommTimeout * 5)
+                    Application.DoEvents() 'Loop until timer expires
+                    System.Threading.Thread.Sleep(0) 'Loop until timer expires
+                End While
 
-            stopWatch.Stop() 'kill the watch
-            If RxFrameReady = True Then 'If we get an answer
-                If (RxFrame(0) = Convert.ToInt32(My.Settings.DeviceID, 16) And RxFrame(2) = &H21) Then 'Make Sure The Command Byte is right
-                    DetailsBoxUpdate("Green", "Success!")
-                    MsgBox("Success!", MsgBoxStyle.OkOnly + 64, "Write Config")
-                    GoodResponse = True
-                Else
-                    If DebugEnabled Then PrintDebug()
-                    DetailsBoxUpdate("Red", "Unknown Frame Error, ReSending...")
+                stopWatch.Stop() 'kill the watch
+                If RxFrameReady = True Then 'If we get an answer
+                    If (RxFrame(0) = Convert.ToInt32(My.Settings.DeviceID, 16) And RxFrame(2) = &H21) Then 'Make Sure The Command Byte is right
+                        DetailsBoxUpdate("Green", "Success!")
+                        MsgBox("Success!", MsgBoxStyle.OkOnly + 64, "Write Config")
+                        GoodResponse = True
+                    Else
+                        If DebugEnabled Then PrintDebug()
+                        DetailsBoxUpdate("Red", "Unknown Frame Error, ReSending...")
+                        RetryCounter += 1
+                        frmMain.lblECMRetries.Text += 1
+                    End If
+                    RxFrameReady = False
+                Else 'No Answer, try and try again
                     RetryCounter += 1
                     frmMain.lblECMRetries.Text += 1
+                    DetailsBoxUpdate("Red", "No Response, Re-Sending The Request")
                 End If
-                RxFrameReady = False
-            Else 'No Answer, try and try again
-                RetryCounter += 1
-                frmMain.lblECMRetries.Text += 1
-                DetailsBoxUpdate("Red", "No Response, Re-Sending The Request")
-            End If
-        End While
-        frmMain.CloseECMPort()
+            End While
+        Finally
+            frmMain.CloseECMPort()
+        End Try
     End Sub
 End Class

@@ -47,7 +47,7 @@ Public Class frmFlexLookup
         '* Ask Before Throwing Away A Modified Cal
         DetailsBoxUpdate("Blue", "Exiting Flex Editor...")
         If BufferChanged Then
-            If MsgBox("Exit Without Saving?", MsgBoxStyle.Question & MsgBoxStyle.YesNo, "Discard Changes") = MsgBoxResult.Yes Then
+            If MsgBox("Exit Without Saving?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Discard Changes") = MsgBoxResult.Yes Then
                 DetailsBoxUpdate("Blue", "Discarding Changes")
             Else
                 ' Cancelling keeps this form open and frmMain disabled.
@@ -83,9 +83,10 @@ Public Class frmFlexLookup
         If fsCalFile.ShowDialog = Windows.Forms.DialogResult.OK Then
             Dim CurFile As New FileInfo(fsCalFile.FileName)
             DetailsBoxUpdate("Yellow", "Selected Filename: " & fsCalFile.FileName)
-            DetailsBoxUpdate("Yellow", "Selected File Size: " & CurFile.Length.ToString)
-            lblCalName.Text = Path.GetFileName(fsCalFile.FileName)
             Try
+                ' A missing file throws here, into the Catch below.
+                DetailsBoxUpdate("Yellow", "Selected File Size: " & CurFile.Length.ToString)
+                lblCalName.Text = Path.GetFileName(fsCalFile.FileName)
                 Using reader As New BinaryReader(File.Open(fsCalFile.FileName, FileMode.Open))
                     ' CalBuffer holds 131073 bytes, and a longer file makes this Read throw into
                     ' the Catch below. The read happens before the size check.
@@ -119,6 +120,8 @@ Public Class frmFlexLookup
                 If OSEIndex = 0 Then
                     'Nothing Found In File
                     MsgBox("Unable To Identify The Cal File", MsgBoxStyle.Information, "OSE File")
+                    ' The buffer now holds this file, so nothing of the last cal may be saved.
+                    ResetForm()
                 Else
                     ' Both signatures accepted above contain "Cal", so this branch runs whenever
                     ' OSEIndex was set.
@@ -152,6 +155,7 @@ Public Class frmFlexLookup
                         txtYAxisMax.Enabled = True
                         txtYAxisMin.Enabled = True
                         'We Have Enabled All Pages We Possibly Can, Give Focus To Button Found Above
+                        PageNumber = 0
                         If LoadCalDetails(0) = False Then
                             MsgBox("UnKnown Error", MsgBoxStyle.Information, "Flex Lookup")
                         Else
@@ -841,7 +845,8 @@ Public Class frmFlexLookup
 #Region "cbbXAxisVariable - Selected Index Changed" 
     ''' <summary>
     ''' Fires on a user choice and also whenever the index-select subs set the selection. A page
-    ''' load therefore rewrites bytes 0-1 with the value just read. BufferChanged is not set here.
+    ''' load therefore rewrites bytes 0-1 with the value just read. BufferChanged is set only when
+    ''' the bytes change.
     ''' </summary>
     Private Sub cbbXAxisVariable_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbbXAxisVariable.SelectedIndexChanged
         '* Take Selected Combobox Variable And Write It To The Buffer
@@ -851,11 +856,13 @@ Public Class frmFlexLookup
             ' Framework runs on. Element 1 is therefore the high byte and goes to offset 0. This
             ' is the inverse of the *256 read in XAxisVariableComboIndexSelect: 0x1234 is stored
             ' as 0x12 then 0x34.
+            If CalBuffer(PageNumber * 169 + AddressOffset + 0) <> XaxisSource(1) Or CalBuffer(PageNumber * 169 + AddressOffset + 1) <> XaxisSource(0) Then BufferChanged = True
             CalBuffer(PageNumber * 169 + AddressOffset + 0) = XaxisSource(1)
             CalBuffer(PageNumber * 169 + AddressOffset + 1) = XaxisSource(0)
         Else
             '* OSE11Pro Cal 
             Dim XaxisSource() As Byte = System.BitConverter.GetBytes(Flex11P_RAM(cbbXAxisVariable.SelectedIndex))
+            If CalBuffer(PageNumber * 169 + AddressOffset + 0) <> XaxisSource(1) Or CalBuffer(PageNumber * 169 + AddressOffset + 1) <> XaxisSource(0) Then BufferChanged = True
             CalBuffer(PageNumber * 169 + AddressOffset + 0) = XaxisSource(1)
             CalBuffer(PageNumber * 169 + AddressOffset + 1) = XaxisSource(0)
         End If
@@ -868,18 +875,20 @@ Public Class frmFlexLookup
 #End Region
 #Region "X Axis Maximum Value Control"
     ''' <summary>
-    ''' Validated runs after focus leaves the box. Empty text and a lone minus sign, typed on the
-    ''' way to a negative value, are skipped without parsing. The max must exceed the current min
-    ''' text, and equal values are refused. VB converts the Text passed ByRef to Double and writes
-    ''' the result back to the box after the call. BufferChanged is not set here.
+    ''' Validated runs after focus leaves the box. Unless both boxes hold numbers, as with empty
+    ''' text or a lone minus sign typed on the way to a negative value, nothing is parsed. The max
+    ''' must exceed the current min text, and equal values are refused. VB converts the Text passed
+    ''' ByRef to Double and writes the result back to the box after the call. BufferChanged is set
+    ''' when the byte changes.
     ''' </summary>
     Private Sub txtXAxisMax_Validated(ByVal sender As Object, ByVal e As EventArgs) Handles txtXAxisMax.Validated
         '* Take New XAxisMax Value And Write It To The Buffer 
-        If txtXAxisMax.Text <> "" And txtXAxisMax.Text <> "-" Then
+        If IsNumeric(txtXAxisMax.Text) And IsNumeric(txtXAxisMin.Text) Then
             If Double.Parse(txtXAxisMax.Text) > Double.Parse(txtXAxisMin.Text) Then
                 Dim XAxisMaxByte As Byte = CalBuffer(PageNumber * 169 + AddressOffset + 3)
                 DeCalcMinMax(cbbXAxisVariable.SelectedItem, txtXAxisMax.Text, XAxisMaxByte)
                 ' Byte 3 of the page holds the X maximum.
+                If CalBuffer(PageNumber * 169 + AddressOffset + 3) <> XAxisMaxByte Then BufferChanged = True
                 CalBuffer(PageNumber * 169 + AddressOffset + 3) = XAxisMaxByte
             Else
                 MsgBox("The X axis max value must be greater than the X axis min value", MsgBoxStyle.Information + MsgBoxStyle.OkCancel, "Error")
@@ -894,11 +903,12 @@ Public Class frmFlexLookup
     ''' </summary>
     Private Sub txtXAxisMin_Validated(ByVal sender As Object, ByVal e As EventArgs) Handles txtXAxisMin.Validated
         '* Take New XAxisMin Value And Write It To The Buffer
-        If txtXAxisMin.Text <> "" And txtXAxisMin.Text <> "-" Then
+        If IsNumeric(txtXAxisMax.Text) And IsNumeric(txtXAxisMin.Text) Then
             If Double.Parse(txtXAxisMax.Text) > Double.Parse(txtXAxisMin.Text) Then
                 Dim XAxisMinByte As Byte = CalBuffer(PageNumber * 169 + AddressOffset + 2)
                 DeCalcMinMax(cbbXAxisVariable.SelectedItem, txtXAxisMin.Text, XAxisMinByte)
                 ' Byte 2 of the page holds the X minimum.
+                If CalBuffer(PageNumber * 169 + AddressOffset + 2) <> XAxisMinByte Then BufferChanged = True
                 CalBuffer(PageNumber * 169 + AddressOffset + 2) = XAxisMinByte
             Else
                 MsgBox("The X axis max value must be greater than the X axis min value", MsgBoxStyle.Information + MsgBoxStyle.OkCancel, "Error")
@@ -944,11 +954,13 @@ Public Class frmFlexLookup
         If OSEType = "OSE12Pro Cal " Then
             Dim YaxisSource() As Byte = System.BitConverter.GetBytes(Flex12P_RAM(cbbYAxisVariable.SelectedIndex))
             ' Same byte order as the X variable, at bytes 4 and 5 of the page.
+            If CalBuffer(PageNumber * 169 + AddressOffset + 4) <> YaxisSource(1) Or CalBuffer(PageNumber * 169 + AddressOffset + 5) <> YaxisSource(0) Then BufferChanged = True
             CalBuffer(PageNumber * 169 + AddressOffset + 4) = YaxisSource(1)
             CalBuffer(PageNumber * 169 + AddressOffset + 5) = YaxisSource(0)
         Else
             '* OSE11Pro Cal 
             Dim YaxisSource() As Byte = System.BitConverter.GetBytes(Flex11P_RAM(cbbYAxisVariable.SelectedIndex))
+            If CalBuffer(PageNumber * 169 + AddressOffset + 4) <> YaxisSource(1) Or CalBuffer(PageNumber * 169 + AddressOffset + 5) <> YaxisSource(0) Then BufferChanged = True
             CalBuffer(PageNumber * 169 + AddressOffset + 4) = YaxisSource(1)
             CalBuffer(PageNumber * 169 + AddressOffset + 5) = YaxisSource(0)
         End If
@@ -959,11 +971,12 @@ Public Class frmFlexLookup
 #End Region
 #Region "Y Axis Maximum Output Control"
     Private Sub txtYAxisMax_Validated(ByVal sender As Object, ByVal e As EventArgs) Handles txtYAxisMax.Validated
-        If txtYAxisMax.Text <> "" And txtYAxisMax.Text <> "-" Then
+        If IsNumeric(txtYAxisMax.Text) And IsNumeric(txtYAxisMin.Text) Then
             If Double.Parse(txtYAxisMax.Text) > Double.Parse(txtYAxisMin.Text) Then
                 Dim YAxisMaxByte As Byte = CalBuffer(PageNumber * 169 + AddressOffset + 7)
                 DeCalcMinMax(cbbYAxisVariable.SelectedItem, txtYAxisMax.Text, YAxisMaxByte)
                 ' Byte 7 of the page holds the Y maximum.
+                If CalBuffer(PageNumber * 169 + AddressOffset + 7) <> YAxisMaxByte Then BufferChanged = True
                 CalBuffer(PageNumber * 169 + AddressOffset + 7) = YAxisMaxByte
             Else
                 MsgBox("The Y axis max value must be greater than the Y axis min value", MsgBoxStyle.Information + MsgBoxStyle.OkCancel, "Error")
@@ -974,11 +987,12 @@ Public Class frmFlexLookup
 #Region "Y Axis Minimum Output Control"
     Private Sub txtYAxisMin_Validated(ByVal sender As Object, ByVal e As EventArgs) Handles txtYAxisMin.Validated
         '* Write Y Axis Minimum Values Back To The Calibration Buffer
-        If txtYAxisMin.Text <> "" And txtYAxisMin.Text <> "-" Then
+        If IsNumeric(txtYAxisMax.Text) And IsNumeric(txtYAxisMin.Text) Then
             If Double.Parse(txtYAxisMax.Text) > Double.Parse(txtYAxisMin.Text) Then
                 Dim YAxisMinByte As Byte = CalBuffer(PageNumber * 169 + AddressOffset + 6)
                 DeCalcMinMax(cbbYAxisVariable.SelectedItem, txtYAxisMin.Text, YAxisMinByte)
                 ' Byte 6 of the page holds the Y minimum.
+                If CalBuffer(PageNumber * 169 + AddressOffset + 6) <> YAxisMinByte Then BufferChanged = True
                 CalBuffer(PageNumber * 169 + AddressOffset + 6) = YAxisMinByte
             Else
                 MsgBox("The Y axis max value must be greater than the Y axis min value", MsgBoxStyle.Information + MsgBoxStyle.OkCancel, "Error")
@@ -1235,7 +1249,7 @@ Public Class frmFlexLookup
                                     ElseIf ParsedLine.Contains("<units>") = True Then   'Change The Units
                                         If IsXAxisMinMaxEntry = True Then                       'XAxis Units
                                             ParsedLine = "      <units>" & XUnits(TypeIydx) & "</units>"
-                                        Else                                                    'YAxis Units
+                                        ElseIf IsYAxisMinMaxEntry = True Then                   'YAxis Units
                                             ParsedLine = "      <units>" & YUnits(TypeIydx) & "</units>"
                                         End If
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "0" & ControlChars.Quote) = True Then     'Enter The ZeroEntry

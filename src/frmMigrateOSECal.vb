@@ -264,8 +264,8 @@ Partial Public Class frmMigrateOSECal
             .Filter = "CAL Files (*.cal)|*.cal"
             .FilterIndex = 1
             .Title = "Open Cal File"
-            ' With this off, a missing file name reaches File.Open, which throws and shows Invalid
-            ' File.
+            ' With this off, a missing file name reaches FileInfo.Length, which throws and shows
+            ' Invalid File.
             .CheckFileExists = False
         End With
 
@@ -273,9 +273,9 @@ Partial Public Class frmMigrateOSECal
         If FileOpener.ShowDialog = Windows.Forms.DialogResult.OK Then
             Dim FileInf As New System.IO.FileInfo(FileOpener.FileName)
             DetailsBoxUpdate("Yellow", "Selected Filename: " & FileOpener.FileName) ' Details Selected Filename
-            DetailsBoxUpdate("Yellow", "Selected File Size: " & FileInf.Length)
-            lblCalName.Text = System.IO.Path.GetFileName(FileOpener.FileName)
             Try
+                DetailsBoxUpdate("Yellow", "Selected File Size: " & FileInf.Length)
+                lblCalName.Text = System.IO.Path.GetFileName(FileOpener.FileName)
                 Using BinaryFileReader As New System.IO.BinaryReader(System.IO.File.Open(FileOpener.FileName, IO.FileMode.Open))
                     BinaryFileReader.Read(CalBuffer, 0, FileInf.Length)
                 End Using
@@ -328,11 +328,11 @@ Partial Public Class frmMigrateOSECal
     Sub InitialiseMigrateForm()
 
 
-        lblCalName.Text = Me.Tag
+        lblCalName.Text = lblCalName.Tag
         OSEType = ""
-        lblCalType.Text = Me.Tag
+        lblCalType.Text = lblCalType.Tag
         OSEVer = ""
-        lblCalVer.Text = Me.Tag
+        lblCalVer.Text = lblCalVer.Tag
         ' Zero is the not-found value the scan relies on.
         OSEIndex = 0
 

@@ -27,7 +27,7 @@ Public Class frmPatchNVRAM
             .Filter = "Bin Files (*.bin)|*.bin"
             .FilterIndex = 1
             .Title = "Open Bin File"
-            .CheckFileExists = False
+            .CheckFileExists = True
         End With
 
         If ModeTenFileDialog.ShowDialog = System.Windows.Forms.DialogResult.OK Then

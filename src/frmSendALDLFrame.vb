@@ -9,6 +9,8 @@ Public Class frmSendALDLFrame
     Private Sub frmSendALDLFrame_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         frmMain.Enabled = True
         Me.btnListenChatter.Text = "Stop Listening"
+        ' Ends a listen still running, which then closes the port.
+        ListenForChatter = False
         ProgramFunctions.DetailsBoxUpdate("Blue", "Ended Send ALDL and Listen For Chatter")
     End Sub
 
@@ -55,7 +57,7 @@ Public Class frmSendALDLFrame
         Try
             ' The timer is stopped first so a tick cannot fire another send while this one waits
             ' in the DoEvents loop below. It is only re-armed at the end. If an exception jumps to
-            ' the empty Catch, recurring sending stays off.
+            ' the Catch, its message is shown and recurring sending stays off.
             tmrRecurringTimer.Enabled = False
 
             ' The port is set up only on the first send from this form. InitCommPort sets
@@ -72,7 +74,7 @@ Public Class frmSendALDLFrame
             If FrameArray.Length >= 2 Then
                 For ct = 0 To FrameArray.Length - 1
                     ' Each field is parsed as hex with "0x" and spaces already removed. A non-hex
-                    ' field throws and ends the send silently.
+                    ' field throws and ends the send with its message.
                     TxFrame(ct) = Convert.ToInt32(FrameArray(ct), 16)
                 Next
 
@@ -177,7 +179,7 @@ Public Class frmSendALDLFrame
                 If CancelTask = True Then
                     Me.TextBoxUpdate("Red", "User Cancelled The Task")
                     ProgramFunctions.DetailsBoxUpdate("Red", "User Cancelled The Task")
-                ElseIf RetryCount >= My.Settings.ECMCommRetries Then
+                ElseIf RetryCount > My.Settings.ECMCommRetries Then
                     Me.TextBoxUpdate("Red", "Too Many ReSends, Aborted Task")
                     ProgramFunctions.DetailsBoxUpdate("Red", "Too Many ReSends, Aborted Task")
                 End If
@@ -222,7 +224,7 @@ Public Class frmSendALDLFrame
             End If
 
         Catch ex As Exception
-
+            Me.TextBoxUpdate("Red", ex.Message)
         End Try
     End Sub
 

@@ -27,7 +27,7 @@ Public Class frmUnkownDetails
             cbbWriteMode.Items.Add(count)
         Next
         ' FindStringExact matches the item text and returns -1 when the stored value is not
-        ' listed, which leaves the box with no selection.
+        ' listed, which leaves the box with no selection, and OK refuses it.
         cbbReadMode.SelectedIndex = cbbReadMode.FindStringExact(My.Settings.UK_ReadMode)
         cbbWriteMode.SelectedIndex = cbbWriteMode.FindStringExact(My.Settings.UK_WriteMode)
 
@@ -153,11 +153,17 @@ Public Class frmUnkownDetails
                 DetailsBoxUpdate("Red", "EEPROM Address Range Error")
             End If
 
-            ' These selections are stored whether or not the ranges passed.
-            My.Settings.UK_ReadMode = cbbReadMode.SelectedItem
-            My.Settings.UK_WriteMode = cbbWriteMode.SelectedItem
-            My.Settings.UK_ReadBytes = cbbBytesToRead.SelectedItem
-            My.Settings.UK_WriteBytes = cbbBytesToWrite.SelectedItem
+            ' These selections are stored whether or not the ranges passed, once each box has one
+            ' of its listed items selected.
+            If cbbReadMode.SelectedIndex = -1 Or cbbWriteMode.SelectedIndex = -1 Or cbbBytesToRead.SelectedIndex = -1 Or cbbBytesToWrite.SelectedIndex = -1 Then
+                ValidateCustomSettings = False
+                DetailsBoxUpdate("Red", "Mode Or Byte Count Not Selected")
+            Else
+                My.Settings.UK_ReadMode = cbbReadMode.SelectedItem
+                My.Settings.UK_WriteMode = cbbWriteMode.SelectedItem
+                My.Settings.UK_ReadBytes = cbbBytesToRead.SelectedItem
+                My.Settings.UK_WriteBytes = cbbBytesToWrite.SelectedItem
+            End If
 
         Catch ex As Exception
             ValidateCustomSettings = False

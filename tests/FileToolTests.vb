@@ -45,7 +45,8 @@ Public Class FileToolTests
         File.WriteAllBytes(Files & "/flex.cal", Cal)
         File.WriteAllLines(Files & "/flex.xdf", {"<XDFFORMAT version=""1.50"">", "<XDFTABLE>", "<title>Flexible Lookup Table B</title>",
                                                  "<XDFAXIS id=""x"">", "<units>x</units>", "<LABEL index=""0"" value=""0""/>", "<LABEL index=""8"" value=""0""/>", "</XDFAXIS>",
-                                                 "<XDFAXIS id=""y"">", "<units>y</units>", "<LABEL index=""16"" value=""0""/>", "</XDFAXIS>", "</XDFTABLE>"})
+                                                 "<XDFAXIS id=""y"">", "<units>y</units>", "<LABEL index=""16"" value=""0""/>", "</XDFAXIS>",
+                                                 "<XDFAXIS id=""z"">", "<units>DC</units>", "</XDFAXIS>", "</XDFTABLE>"})
         UI.Run(Sub()
                    Dim Main = UI.NewMainWindow()
                    Main.FlexibleLookupEditorToolStripMenuItem.PerformClick()
@@ -66,7 +67,12 @@ Public Class FileToolTests
                    Flex.btnSaveCal.PerformClick()
                    UI.Answer(Files & "/flex.xdf", Files & "/saved.xdf")
                    Flex.btnModXDF.PerformClick()
+                   ' An edited axis is not thrown away without asking.
+                   Flex.txtXAxisMax.Text = "4000"
+                   Validate(Flex.txtXAxisMax)
+                   UI.Answer(DialogResult.Yes)
                    Flex.Close()
+                   Assert.Equal("Discard Changes", UI.Asked.Last())
                    Assert.True(Main.Enabled)
                    Assert.Empty(UI.Unexpected)
                End Sub)
@@ -77,6 +83,7 @@ Public Class FileToolTests
         Dim Xdf As String = File.ReadAllText(Files & "/saved.xdf")
         Assert.Contains("<title>Flex - Flexible Lookup Table B - Duty Cycle vs TPS and KPH</title>", Xdf)
         Assert.Contains("<units>KPH</units>", Xdf)
+        Assert.Contains("<units>DC</units>", Xdf)
         Assert.Contains("<LABEL index=""8"" value=""150""/>", Xdf)
         Assert.Contains("<LABEL index=""16"" value=""100""/>", Xdf)
     End Sub
@@ -106,6 +113,7 @@ Public Class FileToolTests
         Dim Files As String = Folder()
         File.WriteAllBytes(Files & "/new.cal", FlexCal(2, 0, 0))
         File.WriteAllBytes(Files & "/flex.cal", FlexCal(1, 0, 2))
+        File.WriteAllBytes(Files & "/none.cal", Images.Filler(6912))
         UI.Run(Sub()
                    UI.NewMainWindow().FlexibleLookupEditorToolStripMenuItem.PerformClick()
                    Dim Flex = WindowsApplication1.My.MyProject.Forms.frmFlexLookup
@@ -123,6 +131,18 @@ Public Class FileToolTests
                    Validate(Flex.txtXAxisMax)
                    Assert.Equal("Invalid Data", UI.Asked.Last())
                    Assert.Equal(200, CType(Field(Flex, "CalBuffer"), Byte())(4604 + 3))
+                   ' With no min, no max is taken.
+                   Flex.txtXAxisMin.Text = ""
+                   Flex.txtXAxisMax.Text = "4000"
+                   Validate(Flex.txtXAxisMax)
+                   Assert.Equal(200, CType(Field(Flex, "CalBuffer"), Byte())(4604 + 3))
+                   ' A file that is no cal, or is not there, leaves nothing to save.
+                   UI.Answer(Files & "/none.cal", DialogResult.OK)
+                   Flex.btnLoadCal.PerformClick()
+                   Assert.False(Flex.btnSaveCal.Enabled)
+                   UI.Answer(Files & "/missing.cal", DialogResult.OK)
+                   Flex.btnLoadCal.PerformClick()
+                   Assert.Equal({"OSE File", "Open OSE File", "OSE Cal File"}, UI.Asked.Skip(UI.Asked.Count - 3))
                    Assert.Empty(UI.Unexpected)
                End Sub)
     End Sub
@@ -155,11 +175,12 @@ Public Class FileToolTests
         UI.Run(Sub()
                    UI.NewMainWindow().MigrateOSECalToolStripMenuItem.PerformClick()
                    Dim Migrate = WindowsApplication1.My.MyProject.Forms.frmMigrateOSECal
-                   UI.Answer(Files & "/old.cal", DialogResult.OK)
+                   UI.Answer(Files & "/missing.cal", DialogResult.OK, Files & "/old.cal", DialogResult.OK)
+                   Migrate.btnLoadOSECal.PerformClick()
                    Migrate.btnLoadOSECal.PerformClick()
                    Migrate.cbbConvertTo.SelectedItem = "01-00-02"
                    Migrate.btnConvertSave.PerformClick()
-                   Assert.Equal({"Open Cal File", "Migrate OSE Cal File"}, UI.Asked)
+                   Assert.Equal({"Open Cal File", "Migrate OSE Cal File", "Open Cal File", "Migrate OSE Cal File"}, UI.Asked)
                    Assert.Empty(UI.Unexpected)
                End Sub)
     End Sub
@@ -226,7 +247,7 @@ Public Class FileToolTests
         UI.Run(Sub()
                    UI.NewMainWindow().PatchNVRAMToolStripMenuItem.PerformClick()
                    Dim Patch = WindowsApplication1.My.MyProject.Forms.frmPatchNVRAM
-                   UI.Answer(Files & "/nvram.bin", Files & "/small.bin", DialogResult.OK)
+                   UI.Answer(Files & "/nvram.bin", Files & "/small.bin", DialogResult.OK, Files & "/missing.bin", DialogResult.OK, DialogResult.Cancel)
                    Patch.btnLoadBin.PerformClick()
                    Patch.btnLoadBin.PerformClick()
                    Assert.Equal({"Open Bin File", "Open Bin File", "File Size Error"}, UI.Asked)
@@ -235,6 +256,10 @@ Public Class FileToolTests
                    Patch.btnPatchBin.PerformClick()
                    Assert.Equal("No File Loaded", Patch.lblStatus.Text)
                    Assert.Equal(3, UI.Asked.Count)
+                   ' The dialog itself refuses a file that is not there.
+                   Patch.btnLoadBin.PerformClick()
+                   Assert.Equal({"Open Bin File", "Open", "Open Bin File"}, UI.Asked.Skip(3))
+                   Assert.Equal("No File Loaded", Patch.lblFileName.Text)
                End Sub)
     End Sub
 

@@ -139,6 +139,7 @@ Public Class ToolWindowTests
                                                      Map.txtROMStart.Text = "8000"
                                                      Map.txtROMEnd.Text = "7FFF"
                                                      Map.txtCALEnd.Text = "4010"
+                                                     Map.cbbBytesToRead.SelectedIndex = -1
                                                      Map.BeginInvoke(New MethodInvoker(AddressOf Map.OK_Button1.PerformClick))
                                                  End Sub),
                              DialogResult.OK,
@@ -146,6 +147,8 @@ Public Class ToolWindowTests
                    Main.CustomMemoryMappingToolStripMenuItem.PerformClick()
                    Assert.Contains("ROM Address Range Error", Main.rtbDetails.Text)
                    Assert.Contains("CAL Address Multiple Error", Main.rtbDetails.Text)
+                   Assert.Contains("Mode Or Byte Count Not Selected", Main.rtbDetails.Text)
+                   Assert.Equal(64, Settings.UK_ReadBytes)
                    Assert.Equal("Nothing Found", WindowsApplication1.DeviceCodeID_str)
                    Assert.Empty(UI.Unexpected)
                End Sub)
@@ -176,6 +179,10 @@ Public Class ToolWindowTests
                        Clock.btnGetLoggerConfig.PerformClick()
                        Assert.Equal("2001", Clock.txtYear.Text)
                        Assert.Equal("2", Clock.txtMonth.Text)
+                       ' A month past a byte stops the write and closes the port.
+                       Clock.txtMonth.Text = "300"
+                       Assert.ThrowsAny(Of OverflowException)(Sub() Clock.btnWriteLoggerConfig.PerformClick())
+                       Assert.False(Main.SerialPort_ECM.IsOpen)
                        Clock.Close()
                        Assert.True(Main.Enabled)
                    End Sub)
@@ -263,6 +270,10 @@ Public Class ToolWindowTests
                        Sender.btnListenChatter.PerformClick()
                        Assert.Contains("Rx'd Frame = F4, 96, 1, ", Sender.rtbDetails.Text)
                        Assert.Equal("Listen To Chatter", Sender.btnListenChatter.Text)
+                       Assert.False(Main.SerialPort_ECM.IsOpen)
+                       ' Closing the window while listening ends the listen too.
+                       UI.After(1000, Sub() Sender.Close())
+                       Sender.btnListenChatter.PerformClick()
                        Assert.False(Main.SerialPort_ECM.IsOpen)
                    End Sub)
         End Using

@@ -128,6 +128,15 @@ Public Class TransferTests
                        Main.ALDLEditorToolStripMenuItem.PerformClick()
                        Assert.False(Main.Enabled)
                        Dim Editor = WindowsApplication1.My.MyProject.Forms.frmALDLEditor
+                       ' A read that fails leaves Write off.
+                       Dim Normal As String = Settings.UseHighSpeedRead
+                       Settings.UseHighSpeedRead = "Enabled"
+                       Settings.ECMCommTimeout = 20
+                       WindowsApplication1.HighSpeedReadMode = 3
+                       UI.Answer(DialogResult.OK)
+                       Editor.btnGetALDL.PerformClick()
+                       Assert.False(Editor.btnWriteALDL.Enabled)
+                       Settings.UseHighSpeedRead = Normal
                        Editor.btnGetALDL.PerformClick()
                        Assert.Equal(4, Editor.cbbNumOfBytes.SelectedItem)
                        Assert.Equal("MAP", Editor.cbbByte20.SelectedItem)

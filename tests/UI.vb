@@ -66,7 +66,8 @@ Public Module UI
             ElseIf TypeOf Answer Is String Then
                 Dim NameLabel As Label = Dialog.Controls.OfType(Of Label)().First(Function(l) l.Text = "File name:")
                 Dialog.Controls.OfType(Of ComboBox)().First(Function(c) Math.Abs(c.Top - NameLabel.Top) < 10).Text = Answer
-                Dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open" Or b.Text = "Save").PerformClick()
+                ' Clicked after this answer, so that a message the dialog itself shows can be answered.
+                Dialog.BeginInvoke(New MethodInvoker(AddressOf Dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open" Or b.Text = "Save").PerformClick))
             ElseIf TypeOf Answer Is DialogResult Then
                 Dialog.DialogResult = Answer
             Else
