@@ -1,6 +1,12 @@
+Imports System
+Imports System.IO.Ports
+Imports Microsoft.VisualBasic
+
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmALDLEditor
     Inherits System.Windows.Forms.Form
+
+#Region " Windows Form Designer generated code "
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
@@ -154,4 +160,7 @@ Partial Public Class frmALDLEditor
             MyBase.Dispose(disposing)
         End Try
     End Sub
+
+#End Region
+
 End Class
