@@ -25,10 +25,10 @@ Module ProgramFunctions
             frmMain.ShowDetailedInformationToolStripMenuItem.Checked = True
             ' The form height decides whether the details panel is visible: 460 shows it and 290
             ' hides it.
-            frmMain.Height = 460
+            frmMain.Height = FormSize_With_Details
         Else
             frmMain.ShowDetailedInformationToolStripMenuItem.Checked = False
-            frmMain.Height = 290
+            frmMain.Height = FormSize_No_Details
         End If
         frmMain.DataControl.Enabled = False
         SetupHeartBeat()
@@ -242,7 +242,7 @@ Module ProgramFunctions
         Catch ex As Exception
             ' The catch also covers a missing file, because CheckFileExists is off and
             ' FileInfo.Length throws for a name that does not exist.
-            MsgBox("Unable to open file, check the file is not in use or open with another program", 48 + 0, "Unable to open file")
+            MsgBox("Unable to open file, check the file is not in use or open with another program", MsgBoxStyle.Exclamation, "Unable to open file")
             Return False
         End Try
     End Function
@@ -274,7 +274,7 @@ Module ProgramFunctions
     ''' </summary>
     Sub FindOSEDevice()
         DetailsBoxUpdate("Orange", "Searching For OSE Device...")
-        ALDLFindDevice(65408, "Mode2")
+        ALDLFindDevice(EcmPcmProgIDAddress, "Mode2")
         If DeviceConnected Then
             IdentifyOSEDevice()
         Else
@@ -291,7 +291,7 @@ Module ProgramFunctions
         DeviceCodeID_str = ""
         If DeviceCodeID_str = "" Then
             DetailsBoxUpdate("Orange", "Searching For RT Modified Factory Device...")
-            ALDLFindDevice(32736, "Mode2")
+            ALDLFindDevice(RTFactProgIDAddress_1, "Mode2")
             If DeviceConnected Then
                 IdentifyRTFactDevice()
             Else
@@ -300,7 +300,7 @@ Module ProgramFunctions
         End If
         If DeviceCodeID_str = "" Then
             DetailsBoxUpdate("Orange", "Searching For RT Modified Factory Device...")
-            ALDLFindDevice(32512, "Mode2")
+            ALDLFindDevice(RTFactProgIDAddress_2, "Mode2")
             If DeviceConnected Then
                 IdentifyRTFactDevice()
             Else
@@ -309,7 +309,7 @@ Module ProgramFunctions
         End If
         If DeviceCodeID_str = "" Then
             DetailsBoxUpdate("Orange", "Searching For RT Modified Factory Device...")
-            ALDLFindDevice(65344, "Mode2")
+            ALDLFindDevice(RTFactProgIDAddress_3, "Mode2")
             If DeviceConnected Then
                 IdentifyRTFactDevice()
             Else
@@ -329,7 +329,7 @@ Module ProgramFunctions
         DeviceCodeID_str = ""
         If DeviceCodeID_str = "" Then
             DetailsBoxUpdate("Orange", "Searching For Kalmaker SP3")
-            ALDLFindDevice(40950, "Mode2")
+            ALDLFindDevice(Kal_SP3_IDAddress, "Mode2")
             If DeviceConnected Then
                 IdentifyKalDevice()
             Else
@@ -338,7 +338,7 @@ Module ProgramFunctions
         End If
         If DeviceCodeID_str = "" Then
             DetailsBoxUpdate("Orange", "Searching For Kalmaker WDS00")
-            ALDLFindDevice(53238, "Mode2")
+            ALDLFindDevice(Kal_WDS0_IDAddress, "Mode2")
             If DeviceConnected Then
                 IdentifyKalDevice()
             Else
@@ -347,7 +347,7 @@ Module ProgramFunctions
         End If
         If DeviceCodeID_str = "" Then
             DetailsBoxUpdate("Orange", "Searching For Kalmaker WDS20/WDS21/WDS30")
-            ALDLFindDevice(28662, "Mode2")
+            ALDLFindDevice(Kal_WDS1_IDAddress, "Mode2")
             If DeviceConnected Then
                 IdentifyKalDevice()
             Else
@@ -356,7 +356,7 @@ Module ProgramFunctions
         End If
         If DeviceCodeID_str = "" Then
             DetailsBoxUpdate("Orange", "Searching For Kalmaker WDS40/WDS41/WDS60/WDS61/WDS70")
-            ALDLFindDevice(22518, "Mode2")
+            ALDLFindDevice(Kal_WDS2_IDAddress, "Mode2")
             If DeviceConnected Then
                 IdentifyKalDevice()
             Else
@@ -365,7 +365,7 @@ Module ProgramFunctions
         End If
         If DeviceCodeID_str = "" Then
             DetailsBoxUpdate("Orange", "Searching For Kalmaker WDS65")
-            ALDLFindDevice(23286, "Mode2")
+            ALDLFindDevice(Kal_WDS3_IDAddress, "Mode2")
             If DeviceConnected Then
                 IdentifyKalDevice()
             Else
@@ -374,7 +374,7 @@ Module ProgramFunctions
         End If
         If DeviceCodeID_str = "" Then
             DetailsBoxUpdate("Orange", "Searching For Kalmaker WDS50/WDS51")
-            ALDLFindDevice(23542, "Mode2")
+            ALDLFindDevice(Kal_WDS4_IDAddress, "Mode2")
             If DeviceConnected Then
                 IdentifyKalDevice()
             Else
@@ -383,7 +383,7 @@ Module ProgramFunctions
         End If
         If DeviceCodeID_str = "" Then
             DetailsBoxUpdate("Orange", "Searching For Kalmaker WDSB3/WDSB4/WDSB5")
-            ALDLFindDevice(32758, "Mode2")
+            ALDLFindDevice(Kal_WDS6_IDAddress, "Mode2")
             If DeviceConnected Then
                 IdentifyKalDevice()
             Else
@@ -392,7 +392,7 @@ Module ProgramFunctions
         End If
         If DeviceCodeID_str = "" Then
             DetailsBoxUpdate("Orange", "Searching For Kalmaker BDS60")
-            ALDLFindDevice(24054, "Mode2")
+            ALDLFindDevice(Kal_WDS5_IDAddress, "Mode2")
             If DeviceConnected Then
                 IdentifyKalDevice()
             Else
@@ -409,7 +409,7 @@ Module ProgramFunctions
     ''' answered or the unlock failed.
     ''' </summary>
     Sub FindFactoryDevice()
-        ALDLFindDevice(65470, "Mode2")
+        ALDLFindDevice(FactoryIDAddress, "Mode2")
         If DeviceConnected Then
             IdentifyFlashFactoryDevice()
         Else
@@ -442,45 +442,45 @@ Module ProgramFunctions
                 DeviceCodeID_str = "$11 OSE " & DeviceType & " PCM"
                 ' The three ID addresses choose which 16 byte header ValidateOSEFile reads for a
                 ' CAL, ALDL or BIN check.
-                CalIDAddress = &H7FF0
-                ALDLIDAddress = &H17F0
-                ProgIDAddress = &HFF80
+                CalIDAddress = PCMCalIDAddress
+                ALDLIDAddress = PCMALDLIDAddress
+                ProgIDAddress = EcmPcmProgIDAddress
                 InitOSE64KAddress()
                 Init424RAMAddress()
                 InitOSEReadWriteModes()
                 FlashBasedPCM = False
             Case "OSE12"
                 DeviceCodeID_str = "$12 OSE " & DeviceType & " ECM"
-                CalIDAddress = &H9AF0
-                ALDLIDAddress = &H9FF0
-                ProgIDAddress = &HFF80
+                CalIDAddress = ECMCalIDAddress
+                ALDLIDAddress = ECMALDLIDAddress
+                ProgIDAddress = EcmPcmProgIDAddress
                 InitOSE32KAddress()
                 Init808RAMAddress()
                 InitOSEReadWriteModes()
                 FlashBasedPCM = False
             Case "OSE58"
                 DeviceCodeID_str = "$58 OSE " & DeviceType & " PCM"
-                CalIDAddress = &H7FF0
-                ALDLIDAddress = &H17F0
-                ProgIDAddress = &HFF80
+                CalIDAddress = PCMCalIDAddress
+                ALDLIDAddress = PCMALDLIDAddress
+                ProgIDAddress = EcmPcmProgIDAddress
                 InitOSE64KAddress()
                 Init424RAMAddress()
                 InitOSEReadWriteModes()
                 FlashBasedPCM = False
             Case "OSE5A"
                 DeviceCodeID_str = "$12 OSE " & DeviceType & " ECM"
-                CalIDAddress = &H9AF0
-                ALDLIDAddress = &H9FF0
-                ProgIDAddress = &HFF80
+                CalIDAddress = ECMCalIDAddress
+                ALDLIDAddress = ECMALDLIDAddress
+                ProgIDAddress = EcmPcmProgIDAddress
                 InitOSE32KAddress()
                 Init808RAMAddress()
                 InitOSEReadWriteModes()
                 FlashBasedPCM = False
             Case "OSE51"
                 DeviceCodeID_str = "$51 OSE " & DeviceType & " PCM"
-                CalIDAddress = &H7FF0
-                ALDLIDAddress = &H17F0
-                ProgIDAddress = &HFF80
+                CalIDAddress = PCMCalIDAddress
+                ALDLIDAddress = PCMALDLIDAddress
+                ProgIDAddress = EcmPcmProgIDAddress
                 InitOSE128kAddress()
                 Init728RAMAddress()
                 InitOSEReadWriteModes()
@@ -488,8 +488,8 @@ Module ProgramFunctions
             Case "OSELo"
                 DeviceCodeID_str = "OSE Lo" & DeviceType & " "
                 CalIDAddress = 0
-                ALDLIDAddress = &HFF80
-                ProgIDAddress = &HFF80
+                ALDLIDAddress = EcmPcmProgIDAddress
+                ProgIDAddress = EcmPcmProgIDAddress
                 CALStart = 0
                 CALEnd = &H3FF
                 ROMStart = 0
@@ -506,8 +506,8 @@ Module ProgramFunctions
             Case "MPRIg"
                 DeviceCodeID_str = "MPR Ig" & DeviceType & " "
                 CalIDAddress = 0
-                ALDLIDAddress = &HFF80
-                ProgIDAddress = &HFF80
+                ALDLIDAddress = EcmPcmProgIDAddress
+                ProgIDAddress = EcmPcmProgIDAddress
                 CALStart = 0
                 CALEnd = &H3FF
                 ROMStart = 0
@@ -526,8 +526,8 @@ Module ProgramFunctions
             Case "OSEMA"
                 DeviceCodeID_str = "OSE MA" & DeviceType & " "
                 CalIDAddress = 0
-                ALDLIDAddress = &HFF80
-                ProgIDAddress = &HFF80
+                ALDLIDAddress = EcmPcmProgIDAddress
+                ProgIDAddress = EcmPcmProgIDAddress
                 CALStart = 0
                 CALEnd = &H3FF
                 'No Defined ROM Start/Endaddress hence option to read whole MCM
@@ -559,414 +559,414 @@ Module ProgramFunctions
         Select Case DeviceCodeID
             Case "NDS03"
                 DeviceCodeID_str = "Kalmaker Street Pro 3, N03"
-                CalIDAddress = &H9FF6
-                ALDLIDAddress = &H9FF6
-                ProgIDAddress = &H9FF6
+                CalIDAddress = Kal_SP3_IDAddress
+                ALDLIDAddress = Kal_SP3_IDAddress
+                ProgIDAddress = Kal_SP3_IDAddress
                 InitSP3Address()
                 Init808RAMAddress()
                 InitEarlyKALReadWriteModes()
                 FlashBasedPCM = False
             Case "NDS04"
                 DeviceCodeID_str = "Kalmaker Street Pro 3, N04"
-                CalIDAddress = &H9FF6
-                ALDLIDAddress = &H9FF6
-                ProgIDAddress = &H9FF6
+                CalIDAddress = Kal_SP3_IDAddress
+                ALDLIDAddress = Kal_SP3_IDAddress
+                ProgIDAddress = Kal_SP3_IDAddress
                 InitSP3Address()
                 Init808RAMAddress()
                 InitEarlyKALReadWriteModes()
                 FlashBasedPCM = False
             Case "NDS05"
                 DeviceCodeID_str = "Kalmaker Street Pro 3, N05"
-                CalIDAddress = &H9FF6
-                ALDLIDAddress = &H9FF6
-                ProgIDAddress = &H9FF6
+                CalIDAddress = Kal_SP3_IDAddress
+                ALDLIDAddress = Kal_SP3_IDAddress
+                ProgIDAddress = Kal_SP3_IDAddress
                 InitSP3Address()
                 Init808RAMAddress()
                 InitEarlyKALReadWriteModes()
                 FlashBasedPCM = False
             Case "NDS06"
                 DeviceCodeID_str = "Kalmaker Street Pro 3, N06"
-                CalIDAddress = &H9FF6
-                ALDLIDAddress = &H9FF6
-                ProgIDAddress = &H9FF6
+                CalIDAddress = Kal_SP3_IDAddress
+                ALDLIDAddress = Kal_SP3_IDAddress
+                ProgIDAddress = Kal_SP3_IDAddress
                 InitSP3Address()
                 Init808RAMAddress()
                 InitEarlyKALReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS00"
                 DeviceCodeID_str = "Kalmaker Workshop W00 ECM"
-                CalIDAddress = &HCFF6
-                ALDLIDAddress = &HCFF6
-                ProgIDAddress = &HCFF6
+                CalIDAddress = Kal_WDS0_IDAddress
+                ALDLIDAddress = Kal_WDS0_IDAddress
+                ProgIDAddress = Kal_WDS0_IDAddress
                 Init16KAddress()
                 Init808RAMAddress()
                 InitEarlyKALReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS10"
                 DeviceCodeID_str = "Kalmaker Workshop W10 ECM"
-                CalIDAddress = &H9FF6
-                ALDLIDAddress = &H9FF6
-                ProgIDAddress = &H9FF6
+                CalIDAddress = Kal_SP3_IDAddress
+                ALDLIDAddress = Kal_SP3_IDAddress
+                ProgIDAddress = Kal_SP3_IDAddress
                 InitSP3Address()
                 Init808RAMAddress()
                 InitEarlyKALReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS11"
                 DeviceCodeID_str = "Kalmaker Workshop W11 ECM"
-                CalIDAddress = &H9FF6
-                ALDLIDAddress = &H9FF6
-                ProgIDAddress = &H9FF6
+                CalIDAddress = Kal_SP3_IDAddress
+                ALDLIDAddress = Kal_SP3_IDAddress
+                ProgIDAddress = Kal_SP3_IDAddress
                 InitSP3Address()
                 Init808RAMAddress()
                 InitEarlyKALReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS20"
                 DeviceCodeID_str = "Kalmaker Workshop W20 PCM"
-                CalIDAddress = &H6FF6
-                ALDLIDAddress = &H6FF6
-                ProgIDAddress = &H6FF6
+                CalIDAddress = Kal_WDS1_IDAddress
+                ALDLIDAddress = Kal_WDS1_IDAddress
+                ProgIDAddress = Kal_WDS1_IDAddress
                 InitWDS20Address()
                 Init424RAMAddress()
                 InitEarlyKALReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS21"
                 DeviceCodeID_str = "Kalmaker Workshop W21 PCM"
-                CalIDAddress = &H6FF6
-                ALDLIDAddress = &H6FF6
-                ProgIDAddress = &H6FF6
+                CalIDAddress = Kal_WDS1_IDAddress
+                ALDLIDAddress = Kal_WDS1_IDAddress
+                ProgIDAddress = Kal_WDS1_IDAddress
                 InitWDS20Address()
                 Init424RAMAddress()
                 InitEarlyKALReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS30"
                 DeviceCodeID_str = "Kalmaker Workshop W30 PCM"
-                CalIDAddress = &H6FF6
-                ALDLIDAddress = &H6FF6
-                ProgIDAddress = &H6FF6
+                CalIDAddress = Kal_WDS1_IDAddress
+                ALDLIDAddress = Kal_WDS1_IDAddress
+                ProgIDAddress = Kal_WDS1_IDAddress
                 InitWDS20Address()
                 Init424RAMAddress()
                 InitEarlyKALReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS31"
                 DeviceCodeID_str = "Kalmaker Workshop W31 PCM"
-                CalIDAddress = &H6FF6
-                ALDLIDAddress = &H6FF6
-                ProgIDAddress = &H6FF6
+                CalIDAddress = Kal_WDS1_IDAddress
+                ALDLIDAddress = Kal_WDS1_IDAddress
+                ProgIDAddress = Kal_WDS1_IDAddress
                 InitWDS20Address()
                 Init424RAMAddress()
                 InitEarlyKALReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS40"
                 DeviceCodeID_str = "Kalmaker Workshop W40 PCM"
-                CalIDAddress = &H57F6
-                ALDLIDAddress = &H57F6
-                ProgIDAddress = &H57F6
+                CalIDAddress = Kal_WDS2_IDAddress
+                ALDLIDAddress = Kal_WDS2_IDAddress
+                ProgIDAddress = Kal_WDS2_IDAddress
                 InitWDS40Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS41"
                 DeviceCodeID_str = "Kalmaker Workshop W41 PCM"
-                CalIDAddress = &H57F6
-                ALDLIDAddress = &H57F6
-                ProgIDAddress = &H57F6
+                CalIDAddress = Kal_WDS2_IDAddress
+                ALDLIDAddress = Kal_WDS2_IDAddress
+                ProgIDAddress = Kal_WDS2_IDAddress
                 InitWDS40Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS42"
                 DeviceCodeID_str = "Kalmaker Workshop W42 PCM"
-                CalIDAddress = &H57F6
-                ALDLIDAddress = &H57F6
-                ProgIDAddress = &H57F6
+                CalIDAddress = Kal_WDS2_IDAddress
+                ALDLIDAddress = Kal_WDS2_IDAddress
+                ProgIDAddress = Kal_WDS2_IDAddress
                 InitWDS40Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS43"
                 DeviceCodeID_str = "Kalmaker Workshop W43 PCM"
-                CalIDAddress = &H57F6
-                ALDLIDAddress = &H57F6
-                ProgIDAddress = &H57F6
+                CalIDAddress = Kal_WDS2_IDAddress
+                ALDLIDAddress = Kal_WDS2_IDAddress
+                ProgIDAddress = Kal_WDS2_IDAddress
                 InitWDS40Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS44"
                 DeviceCodeID_str = "Kalmaker Workshop W44 PCM"
-                CalIDAddress = &H57F6
-                ALDLIDAddress = &H57F6
-                ProgIDAddress = &H57F6
+                CalIDAddress = Kal_WDS2_IDAddress
+                ALDLIDAddress = Kal_WDS2_IDAddress
+                ProgIDAddress = Kal_WDS2_IDAddress
                 InitWDS40Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS45"
                 DeviceCodeID_str = "Kalmaker Workshop W45 PCM"
-                CalIDAddress = &H5BF6
-                ALDLIDAddress = &H5BF6
-                ProgIDAddress = &H5BF6
+                CalIDAddress = Kal_WDS4_IDAddress
+                ALDLIDAddress = Kal_WDS4_IDAddress
+                ProgIDAddress = Kal_WDS4_IDAddress
                 InitWDS50Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS46"
                 DeviceCodeID_str = "Kalmaker Workshop W46 PCM"
-                CalIDAddress = &H5BF6
-                ALDLIDAddress = &H5BF6
-                ProgIDAddress = &H5BF6
+                CalIDAddress = Kal_WDS4_IDAddress
+                ALDLIDAddress = Kal_WDS4_IDAddress
+                ProgIDAddress = Kal_WDS4_IDAddress
                 InitWDS50Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS50"
                 DeviceCodeID_str = "Kalmaker Workshop W50 PCM"
-                CalIDAddress = &H5BF6
-                ALDLIDAddress = &H5BF6
-                ProgIDAddress = &H5BF6
+                CalIDAddress = Kal_WDS4_IDAddress
+                ALDLIDAddress = Kal_WDS4_IDAddress
+                ProgIDAddress = Kal_WDS4_IDAddress
                 InitWDS50Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS51"
                 DeviceCodeID_str = "Kalmaker Workshop W51 PCM"
-                CalIDAddress = &H5BF6
-                ALDLIDAddress = &H5BF6
-                ProgIDAddress = &H5BF6
+                CalIDAddress = Kal_WDS4_IDAddress
+                ALDLIDAddress = Kal_WDS4_IDAddress
+                ProgIDAddress = Kal_WDS4_IDAddress
                 InitWDS50Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS52"
                 DeviceCodeID_str = "Kalmaker Workshop W52 PCM"
-                CalIDAddress = &H5BF6
-                ALDLIDAddress = &H5BF6
-                ProgIDAddress = &H5BF6
+                CalIDAddress = Kal_WDS4_IDAddress
+                ALDLIDAddress = Kal_WDS4_IDAddress
+                ProgIDAddress = Kal_WDS4_IDAddress
                 InitWDS50Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS53"
                 DeviceCodeID_str = "Kalmaker Workshop W53 PCM"
-                CalIDAddress = &H5BF6
-                ALDLIDAddress = &H5BF6
-                ProgIDAddress = &H5BF6
+                CalIDAddress = Kal_WDS4_IDAddress
+                ALDLIDAddress = Kal_WDS4_IDAddress
+                ProgIDAddress = Kal_WDS4_IDAddress
                 InitWDS50Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS54"
                 DeviceCodeID_str = "Kalmaker Workshop W54 PCM"
-                CalIDAddress = &H5BF6
-                ALDLIDAddress = &H5BF6
-                ProgIDAddress = &H5BF6
+                CalIDAddress = Kal_WDS4_IDAddress
+                ALDLIDAddress = Kal_WDS4_IDAddress
+                ProgIDAddress = Kal_WDS4_IDAddress
                 InitWDS50Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS55"
                 DeviceCodeID_str = "Kalmaker Workshop W55 PCM"
-                CalIDAddress = &H5BF6
-                ALDLIDAddress = &H5BF6
-                ProgIDAddress = &H5BF6
+                CalIDAddress = Kal_WDS4_IDAddress
+                ALDLIDAddress = Kal_WDS4_IDAddress
+                ProgIDAddress = Kal_WDS4_IDAddress
                 InitWDS50Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS56"
                 DeviceCodeID_str = "Kalmaker Workshop W56 PCM"
-                CalIDAddress = &H5BF6
-                ALDLIDAddress = &H5BF6
-                ProgIDAddress = &H5BF6
+                CalIDAddress = Kal_WDS4_IDAddress
+                ALDLIDAddress = Kal_WDS4_IDAddress
+                ProgIDAddress = Kal_WDS4_IDAddress
                 InitWDS50Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS60"
                 DeviceCodeID_str = "Kalmaker Workshop W60 PCM"
-                CalIDAddress = &H57F6
-                ALDLIDAddress = &H57F6
-                ProgIDAddress = &H57F6
+                CalIDAddress = Kal_WDS2_IDAddress
+                ALDLIDAddress = Kal_WDS2_IDAddress
+                ProgIDAddress = Kal_WDS2_IDAddress
                 InitWDS40Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS61"
                 DeviceCodeID_str = "Kalmaker Workshop W61 PCM"
-                CalIDAddress = &H57F6
-                ALDLIDAddress = &H57F6
-                ProgIDAddress = &H57F6
+                CalIDAddress = Kal_WDS2_IDAddress
+                ALDLIDAddress = Kal_WDS2_IDAddress
+                ProgIDAddress = Kal_WDS2_IDAddress
                 InitWDS40Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS62"
                 DeviceCodeID_str = "Kalmaker Workshop W62 PCM"
-                CalIDAddress = &H57F6
-                ALDLIDAddress = &H57F6
-                ProgIDAddress = &H57F6
+                CalIDAddress = Kal_WDS2_IDAddress
+                ALDLIDAddress = Kal_WDS2_IDAddress
+                ProgIDAddress = Kal_WDS2_IDAddress
                 InitWDS40Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS63"
                 DeviceCodeID_str = "Kalmaker Workshop W63 PCM"
-                CalIDAddress = &H57F6
-                ALDLIDAddress = &H57F6
-                ProgIDAddress = &H57F6
+                CalIDAddress = Kal_WDS2_IDAddress
+                ALDLIDAddress = Kal_WDS2_IDAddress
+                ProgIDAddress = Kal_WDS2_IDAddress
                 InitWDS40Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS64"
                 DeviceCodeID_str = "Kalmaker Workshop W64 PCM"
-                CalIDAddress = &H57F6
-                ALDLIDAddress = &H57F6
-                ProgIDAddress = &H57F6
+                CalIDAddress = Kal_WDS2_IDAddress
+                ALDLIDAddress = Kal_WDS2_IDAddress
+                ProgIDAddress = Kal_WDS2_IDAddress
                 InitWDS40Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS65"
                 DeviceCodeID_str = "Kalmaker Workshop W65 PCM"
-                CalIDAddress = &H5AF6
-                ALDLIDAddress = &H5AF6
-                ProgIDAddress = &H5AF6
+                CalIDAddress = Kal_WDS3_IDAddress
+                ALDLIDAddress = Kal_WDS3_IDAddress
+                ProgIDAddress = Kal_WDS3_IDAddress
                 InitWDS65Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS70"
                 DeviceCodeID_str = "Kalmaker Workshop W70 PCM"
-                CalIDAddress = &H57F6
-                ALDLIDAddress = &H57F6
-                ProgIDAddress = &H57F6
+                CalIDAddress = Kal_WDS2_IDAddress
+                ALDLIDAddress = Kal_WDS2_IDAddress
+                ProgIDAddress = Kal_WDS2_IDAddress
                 InitWDS40Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS71"
                 DeviceCodeID_str = "Kalmaker Workshop W71 PCM"
-                CalIDAddress = &H57F6
-                ALDLIDAddress = &H57F6
-                ProgIDAddress = &H57F6
+                CalIDAddress = Kal_WDS2_IDAddress
+                ALDLIDAddress = Kal_WDS2_IDAddress
+                ProgIDAddress = Kal_WDS2_IDAddress
                 InitWDS40Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS72"
                 DeviceCodeID_str = "Kalmaker Workshop W72 PCM"
-                CalIDAddress = &H57F6
-                ALDLIDAddress = &H57F6
-                ProgIDAddress = &H57F6
+                CalIDAddress = Kal_WDS2_IDAddress
+                ALDLIDAddress = Kal_WDS2_IDAddress
+                ProgIDAddress = Kal_WDS2_IDAddress
                 InitWDS40Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS73"
                 DeviceCodeID_str = "Kalmaker Workshop W73 PCM"
-                CalIDAddress = &H57F6
-                ALDLIDAddress = &H57F6
-                ProgIDAddress = &H57F6
+                CalIDAddress = Kal_WDS2_IDAddress
+                ALDLIDAddress = Kal_WDS2_IDAddress
+                ProgIDAddress = Kal_WDS2_IDAddress
                 InitWDS40Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS74"
                 DeviceCodeID_str = "Kalmaker Workshop W74 PCM"
-                CalIDAddress = &H57F6
-                ALDLIDAddress = &H57F6
-                ProgIDAddress = &H57F6
+                CalIDAddress = Kal_WDS2_IDAddress
+                ALDLIDAddress = Kal_WDS2_IDAddress
+                ProgIDAddress = Kal_WDS2_IDAddress
                 InitWDS40Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS75"
                 DeviceCodeID_str = "Kalmaker Workshop W75 PCM"
-                CalIDAddress = &H5AF6
-                ALDLIDAddress = &H5AF6
-                ProgIDAddress = &H5AF6
+                CalIDAddress = Kal_WDS3_IDAddress
+                ALDLIDAddress = Kal_WDS3_IDAddress
+                ProgIDAddress = Kal_WDS3_IDAddress
                 InitWDS65Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS81"
                 DeviceCodeID_str = "Kalmaker Workshop W81 PCM"
-                CalIDAddress = &H5BF6
-                ALDLIDAddress = &H5BF6
-                ProgIDAddress = &H5BF6
+                CalIDAddress = Kal_WDS4_IDAddress
+                ALDLIDAddress = Kal_WDS4_IDAddress
+                ProgIDAddress = Kal_WDS4_IDAddress
                 InitWDS80Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS83"
                 DeviceCodeID_str = "Kalmaker Workshop W83 PCM"
-                CalIDAddress = &H5BF6
-                ALDLIDAddress = &H5BF6
-                ProgIDAddress = &H5BF6
+                CalIDAddress = Kal_WDS4_IDAddress
+                ALDLIDAddress = Kal_WDS4_IDAddress
+                ProgIDAddress = Kal_WDS4_IDAddress
                 InitWDS80Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS84"
                 DeviceCodeID_str = "Kalmaker Workshop W84 PCM"
-                CalIDAddress = &H5BF6
-                ALDLIDAddress = &H5BF6
-                ProgIDAddress = &H5BF6
+                CalIDAddress = Kal_WDS4_IDAddress
+                ALDLIDAddress = Kal_WDS4_IDAddress
+                ProgIDAddress = Kal_WDS4_IDAddress
                 InitWDS80Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS85"
                 DeviceCodeID_str = "Kalmaker Workshop W85 PCM"
-                CalIDAddress = &H5BF6
-                ALDLIDAddress = &H5BF6
-                ProgIDAddress = &H5BF6
+                CalIDAddress = Kal_WDS4_IDAddress
+                ALDLIDAddress = Kal_WDS4_IDAddress
+                ProgIDAddress = Kal_WDS4_IDAddress
                 InitWDS80Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS86"
                 DeviceCodeID_str = "Kalmaker Workshop W86 PCM"
-                CalIDAddress = &H5BF6
-                ALDLIDAddress = &H5BF6
-                ProgIDAddress = &H5BF6
+                CalIDAddress = Kal_WDS4_IDAddress
+                ALDLIDAddress = Kal_WDS4_IDAddress
+                ProgIDAddress = Kal_WDS4_IDAddress
                 InitWDS80Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS91"
                 DeviceCodeID_str = "Kalmaker Workshop W91 PCM"
-                CalIDAddress = &H5BF6
-                ALDLIDAddress = &H5BF6
-                ProgIDAddress = &H5BF6
+                CalIDAddress = Kal_WDS4_IDAddress
+                ALDLIDAddress = Kal_WDS4_IDAddress
+                ProgIDAddress = Kal_WDS4_IDAddress
                 InitWDS80Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS93"
                 DeviceCodeID_str = "Kalmaker Workshop W93 PCM"
-                CalIDAddress = &H5BF6
-                ALDLIDAddress = &H5BF6
-                ProgIDAddress = &H5BF6
+                CalIDAddress = Kal_WDS4_IDAddress
+                ALDLIDAddress = Kal_WDS4_IDAddress
+                ProgIDAddress = Kal_WDS4_IDAddress
                 InitWDS80Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS95"
                 DeviceCodeID_str = "Kalmaker Workshop W95 PCM"
-                CalIDAddress = &H5BF6
-                ALDLIDAddress = &H5BF6
-                ProgIDAddress = &H5BF6
+                CalIDAddress = Kal_WDS4_IDAddress
+                ALDLIDAddress = Kal_WDS4_IDAddress
+                ProgIDAddress = Kal_WDS4_IDAddress
                 InitWDS80Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
                 FlashBasedPCM = False
             Case "WDS96"
                 DeviceCodeID_str = "Kalmaker Workshop W96 PCM"
-                CalIDAddress = &H5BF6
-                ALDLIDAddress = &H5BF6
-                ProgIDAddress = &H5BF6
+                CalIDAddress = Kal_WDS4_IDAddress
+                ALDLIDAddress = Kal_WDS4_IDAddress
+                ProgIDAddress = Kal_WDS4_IDAddress
                 InitWDS80Address()
                 Init728RAMAddress()
                 InitLateKalReadWriteModes()
@@ -977,9 +977,9 @@ Module ProgramFunctions
             Case "WDSA0", "WDSA1", "WDSA3", "WDSA4", "WDSA5", "WDSA6", _
                 "WDSB0", "WDSB1", "WDSB3", "WDSB4"
                 DeviceCodeID_str = "Kalmaker Workshop WAx/WBx PCM"
-                CalIDAddress = &H7FF6
-                ALDLIDAddress = &H7FF6
-                ProgIDAddress = &H7FF6
+                CalIDAddress = Kal_WDS6_IDAddress
+                ALDLIDAddress = Kal_WDS6_IDAddress
+                ProgIDAddress = Kal_WDS6_IDAddress
                 FlashBasedPCM = True
                 InitFlashReadMode()
                 Init9238RAMAddress()
@@ -1123,14 +1123,14 @@ Module ProgramFunctions
     ''' recognised.
     ''' </summary>
     Function IdentifyFlashPCM()
-        If GetModexData(2, &HE00) Then
+        If GetModexData(2, PCMVINAddress) Then
             DeviceVIN = Encoding.Default.GetChars(RxFrame, 35, 17)
             DeviceBCC = Encoding.Default.GetChars(RxFrame, 7, 4)
-            If GetModexData(2, &H4000) Then
+            If GetModexData(2, PCMCalValidate) Then
                 ' DeviceCodeBase is later compared with the 6 bytes that ValidateFlashFile takes
                 ' from WriteBin at &H4000.
                 DeviceCodeBase = Encoding.Default.GetChars(RxFrame, 3, 6)
-                If GetModexData(2, &H2080) Then
+                If GetModexData(2, PCMTypeAddress) Then
                     If FlashPCMName(Encoding.Default.GetChars(RxFrame, 3, 10)) <> "" Then
                         DeviceCodeID_str = FlashPCMName(Encoding.Default.GetChars(RxFrame, 3, 10))
                     Else
@@ -1264,20 +1264,20 @@ Module ProgramFunctions
     ''' checksum follows the OSE 64K layout: the word at &amp;H4006, summed over &amp;H8000 to the end.
     ''' </summary>
     Sub InitFlashAddress()
-        CALStart = &H4000
-        CALEnd = &H7FFF
-        ROMStart = 0
-        ROMEnd = &H1FFFF
+        CALStart = _FlashCalStart
+        CALEnd = _FlashCalEnd
+        ROMStart = _FlashStart
+        ROMEnd = _FlashEnd
         CheckSumAddress = &H4006
         CheckSumStart = &H8000
         CheckSumStop = &H1FFFF
     End Sub
 
     Sub InitOSE128kAddress()
-        CALStart = &H2000
-        CALEnd = &H5FFF
-        ROMStart = 0
-        ROMEnd = &H1FFFF
+        CALStart = _OSE128KCalStart
+        CALEnd = _OSE128KCalEnd
+        ROMStart = _OSE128KStart
+        ROMEnd = _OSE128KEnd
     End Sub
 
     ''' <summary>
@@ -1285,17 +1285,17 @@ Module ProgramFunctions
     ''' &amp;H4006 and &amp;H4007.
     ''' </summary>
     Sub InitOSE64KAddress()
-        CALStart = &H4000
-        CALEnd = &H7FFF
-        ROMStart = 0
-        ROMEnd = &HFFFF
-        ALDLStart = &H1280
-        ALDLEnd = &H17FF
-        BinWriteStart = &H1280
-        BinWriteEnd = &HFFFF
-        CheckSumAddress = &H4006
-        CheckSumStart = &H8000
-        CheckSumStop = &HFFFF
+        CALStart = _OSE64KCalStart
+        CALEnd = _OSE64KCalEnd
+        ROMStart = _OSE64KStart
+        ROMEnd = _OSE64KEnd
+        ALDLStart = _OSE64KALDLStart
+        ALDLEnd = _OSE64KALDLEnd
+        BinWriteStart = _OSE64KM16Start
+        BinWriteEnd = _OSE64KM16End
+        CheckSumAddress = _OSE64KCheckSumAddress
+        CheckSumStart = _OSE64KCheckSumStart
+        CheckSumStop = _OSE64KCheckSumStop
     End Sub
 
     ''' <summary>
@@ -1303,73 +1303,73 @@ Module ProgramFunctions
     ''' covers &amp;HA000 to &amp;HFFFF and is stored at &amp;H8006 and &amp;H8007.
     ''' </summary>
     Sub InitOSE32KAddress()
-        CALStart = &H8000
-        CALEnd = &H9AFF
-        ROMStart = &H8000
-        ROMEnd = &HFFFF
-        ALDLStart = &H9B00
-        ALDLEnd = &H9FFF
-        BinWriteStart = &H8000
-        BinWriteEnd = &HFFFF
-        CheckSumAddress = &H8006
-        CheckSumStart = &HA000
-        CheckSumStop = &HFFFF
+        CALStart = _OSE32KCalStart
+        CALEnd = _OSE32KCalEnd
+        ROMStart = _OSE32KStart
+        ROMEnd = _OSE32KEnd
+        ALDLStart = _OSE32KALDLStart
+        ALDLEnd = _OSE32KALDLEnd
+        BinWriteStart = _OSE32KM16Start
+        BinWriteEnd = _OSE32KM16End
+        CheckSumAddress = _OSE32KCheckSumAddress
+        CheckSumStart = _OSE32KCheckSumStart
+        CheckSumStop = _OSE32KCheckSumStop
     End Sub
 
     Sub Init16KAddress()
-        CALStart = &HC000
-        CALEnd = &HCFFF
-        ROMStart = &HC000
-        ROMEnd = &HFFFF
+        CALStart = _16KCalStart
+        CALEnd = _16KCalEnd
+        ROMStart = _16KStart
+        ROMEnd = _16KEnd
     End Sub
 
     Sub InitSP3Address()
-        CALStart = &H8000
-        CALEnd = &H9FFF
-        ROMStart = &H8000
-        ROMEnd = &HFFFF
+        CALStart = _SP3CalStart
+        CALEnd = _SP3CalEnd
+        ROMStart = _SP3Start
+        ROMEnd = _SP3End
     End Sub
 
     Sub InitWDS20Address()
-        CALStart = &H4000
-        CALEnd = &H6FFF
-        ROMStart = 0
-        ROMEnd = &HFFFF
+        CALStart = _WDS20CalStart
+        CALEnd = _WDS20CalEnd
+        ROMStart = _WDS20Start
+        ROMEnd = _WDS20End
     End Sub
 
     Sub InitWDS40Address()
-        CALStart = &H2000
-        CALEnd = &H57FF
-        ROMStart = 0
-        ROMEnd = &HFFFF
+        CALStart = _WDS40CalStart
+        CALEnd = _WDS40CalEnd
+        ROMStart = _WDS40Start
+        ROMEnd = _WDS40End
     End Sub
 
     Sub InitWDS50Address()
-        CALStart = &H2000
-        CALEnd = &H5BFF
-        ROMStart = 0
-        ROMEnd = &HFFFF
+        CALStart = _WDS50CalStart
+        CALEnd = _WDS50CalEnd
+        ROMStart = _WDS50Start
+        ROMEnd = _WDS50End
     End Sub
 
     Sub InitWDS65Address()
-        CALStart = &H2000
-        CALEnd = &H5AFF
-        ROMStart = 0
-        ROMEnd = &HFFFF
+        CALStart = _WDS65CalStart
+        CALEnd = _WDS65CalEnd
+        ROMStart = _WDS65Start
+        ROMEnd = _WDS65End
     End Sub
 
     Sub InitWDS80Address()
-        CALStart = &H2000
-        CALEnd = &H5BFF
-        ROMStart = 0
-        ROMEnd = &HFFFF
+        CALStart = _WDS80CalStart
+        CALEnd = _WDS80CalEnd
+        ROMStart = _WDS80Start
+        ROMEnd = _WDS80End
     End Sub
 
     Sub InitWDSB3Address()
-        CALStart = &H4000
-        CALEnd = &H7FFF
-        ROMStart = 0
-        ROMEnd = &HFFFF
+        CALStart = _WDSB3CalStart
+        CALEnd = _WDSB3CalEnd
+        ROMStart = _WDSB3Start
+        ROMEnd = _WDSB3End
     End Sub
 
     Sub InitEarlyKALReadWriteModes()
@@ -1406,10 +1406,10 @@ Module ProgramFunctions
     End Sub
 
     Sub Init128kAddress()
-        CALStart = &H2000
-        CALEnd = &H5FFF
-        ROMStart = 0
-        ROMEnd = &H1FFFF
+        CALStart = _128KCalStart
+        CALEnd = _128KCalEnd
+        ROMStart = _128KStart
+        ROMEnd = _128KEnd
     End Sub
 
     ''' <summary>
@@ -1417,24 +1417,24 @@ Module ProgramFunctions
     ''' 16384.
     ''' </summary>
     Sub Init128kAddress2()
-        CALStart = &H2000
-        CALEnd = &H603F
-        ROMStart = 0
-        ROMEnd = &H1FFFF
+        CALStart = _128KCalStart
+        CALEnd = _128KCalEnd2
+        ROMStart = _128KStart
+        ROMEnd = _128KEnd
     End Sub
 
     Sub Init64KAddress()
-        CALStart = &H4000
-        CALEnd = &H7FFF
-        ROMStart = 0
-        ROMEnd = &HFFFF
+        CALStart = _64KCalStart
+        CALEnd = _64KCalEnd
+        ROMStart = _64KStart
+        ROMEnd = _64KEnd
     End Sub
 
     Sub Init32KAddress()
-        CALStart = &H8000
-        CALEnd = &H8FFF
-        ROMStart = &H8000
-        ROMEnd = &HFFFF
+        CALStart = _32KCalStart
+        CALEnd = _32KCalEnd
+        ROMStart = _32KStart
+        ROMEnd = _32KEnd
     End Sub
 
     ''' <summary>
@@ -1491,32 +1491,32 @@ Module ProgramFunctions
     ''' Unlike the other RAM maps, this one leaves EEPROMStart and EEPROMEnd unchanged.
     ''' </summary>
     Sub Init808RAMAddress()
-        RAMStart = &H0
-        RAMEnd = &H1FF
+        RAMStart = _808RAMStart
+        RAMEnd = _808RAMEnd
     End Sub
 
     Sub Init424RAMAddress()
-        RAMStart = &H0
-        RAMEnd = &H8FF
-        EEPROMStart = &HE00
-        EEPROMEnd = &HFFF
+        RAMStart = _424RAMStart
+        RAMEnd = _424RAMEnd
+        EEPROMStart = _424EEPROMStart
+        EEPROMEnd = _424EEPROMEnd
     End Sub
 
     Sub Init728RAMAddress()
-        RAMStart = &H0
-        RAMEnd = &H1FFF
-        EEPROMStart = &HE00
-        EEPROMEnd = &HFFF
+        RAMStart = _728RAMStart
+        RAMEnd = _728RAMEnd
+        EEPROMStart = _728EEPROMStart
+        EEPROMEnd = _728EEPROMEnd
     End Sub
 
     ''' <summary>
     ''' The EEPROM here is 256 bytes, against 512 in the 424 and 728 maps.
     ''' </summary>
     Sub Init9238RAMAddress()
-        RAMStart = &H0
-        RAMEnd = &H1FFF
-        EEPROMStart = &HE00
-        EEPROMEnd = &HEFF
+        RAMStart = _9238RAMStart
+        RAMEnd = _9238RAMEnd
+        EEPROMStart = _9238EEPROMStart
+        EEPROMEnd = _9238EEPROMEnd
     End Sub
 
     ''' <summary>
@@ -1677,7 +1677,7 @@ Module ProgramFunctions
         ' CAL and BIN both read at &H4000, because the flash map's cal starts there and OpenFile
         ' places a cal-only file at CALStart.
         If CheckWhat = "CAL" Or CheckWhat = "Cal" Or CheckWhat = "BIN" Or CheckWhat = "Bin" Then
-            FileType = Encoding.Default.GetChars(WriteBin, &H4000, 6)
+            FileType = Encoding.Default.GetChars(WriteBin, PCMCalValidate, 6)
         Else
             FileType = "Error"
         End If

@@ -25,14 +25,14 @@ Partial Public Class frmALDLEditor
             If DeviceVersion = "00-00-00" Or DeviceVersion = "00-00-01" Or DeviceVersion = "00-00-02" Or DeviceVersion = "00-00-03" Or DeviceVersion = "00-00-04" Or DeviceVersion = "01-00-00" Or DeviceVersion = "01-00-01" Then
                 ' The image stores count + 1, so a stored 5 gives index 3, which shows 4. A stored
                 ' 1 clears the selection, and any value outside 1 to 25 throws.
-                cbbNumOfBytes.SelectedIndex = ALDLBuffer(&H9D42) - 2
+                cbbNumOfBytes.SelectedIndex = ALDLBuffer(ALDLByteNumOffset12P) - 2
                 EnableEditorComboBoxes(cbbNumOfBytes.SelectedIndex)
             Else
-                cbbNumOfBytes.SelectedIndex = ALDLBuffer(&H9D49) - 2
+                cbbNumOfBytes.SelectedIndex = ALDLBuffer(ALDLByteNumOffset12PV102) - 2
                 EnableEditorComboBoxes(cbbNumOfBytes.SelectedIndex)
             End If
         Else
-            cbbNumOfBytes.SelectedIndex = ALDLBuffer(&H1598) - 2
+            cbbNumOfBytes.SelectedIndex = ALDLBuffer(ALDLByteNumOffset11P) - 2
             EnableEditorComboBoxes(cbbNumOfBytes.SelectedIndex)
         End If
         NumOfBytesSet = 0
@@ -46,13 +46,12 @@ Partial Public Class frmALDLEditor
             PopulateSingleEditorCombo(NumOfBytesSet)
             If DeviceCodeID_str = "$12 OSE Pro  ECM" Then
                 If DeviceVersion = "00-00-00" Or DeviceVersion = "00-00-01" Or DeviceVersion = "00-00-02" Or DeviceVersion = "00-00-03" Or DeviceVersion = "00-00-04" Or DeviceVersion = "01-00-00" Or DeviceVersion = "01-00-01" Then
-                    SelectSingleEditorComboIndex(NumOfBytesSet, (&H9D47 + (NumOfBytesSet * 2)))
+                    SelectSingleEditorComboIndex(NumOfBytesSet, (ALDLMessageOffset12P + (NumOfBytesSet * 2)))
                 Else
-                    SelectSingleEditorComboIndex(NumOfBytesSet, (&H9D4E + (NumOfBytesSet * 2)))
+                    SelectSingleEditorComboIndex(NumOfBytesSet, (ALDLMessageOffset12PV102 + (NumOfBytesSet * 2)))
                 End If
             Else
-                ' 5534 is &H159E, six bytes past the count byte at &H1598.
-                SelectSingleEditorComboIndex(NumOfBytesSet, 5534 + (NumOfBytesSet * 2))
+                SelectSingleEditorComboIndex(NumOfBytesSet, ALDLMessageOffset11P + (NumOfBytesSet * 2))
             End If
             NumOfBytesSet += 1
         End While
@@ -145,12 +144,12 @@ Partial Public Class frmALDLEditor
                         ' Stored as count + 1, the reverse of the read in
                         ' PopulateEditorComboBoxes, so the load-time event writes back the same
                         ' value it read.
-                        ALDLBuffer(&H9D42) = cbbNumOfBytes.SelectedItem + 1
+                        ALDLBuffer(ALDLByteNumOffset12P) = cbbNumOfBytes.SelectedItem + 1
                     Else
-                        ALDLBuffer(&H9D49) = cbbNumOfBytes.SelectedItem + 1
+                        ALDLBuffer(ALDLByteNumOffset12PV102) = cbbNumOfBytes.SelectedItem + 1
                     End If
                 Else
-                    ALDLBuffer(&H1598) = cbbNumOfBytes.SelectedItem + 1
+                    ALDLBuffer(ALDLByteNumOffset11P) = cbbNumOfBytes.SelectedItem + 1
                 End If
             End If
         End If
@@ -163,16 +162,16 @@ Partial Public Class frmALDLEditor
             ' bits.
             Dim ALDL_Address() As Byte = BitConverter.GetBytes(ALDL12P_RAM(ComboName.SelectedIndex))
             If DeviceVersion = "00-00-00" Or DeviceVersion = "00-00-01" Or DeviceVersion = "00-00-02" Or DeviceVersion = "00-00-03" Or DeviceVersion = "00-00-04" Or DeviceVersion = "01-00-00" Or DeviceVersion = "01-00-01" Then
-                ALDLBuffer((&H9D47 + (ComboName.Tag * 2))) = ALDL_Address(1)
-                ALDLBuffer((&H9D48 + (ComboName.Tag * 2))) = ALDL_Address(0)
+                ALDLBuffer((ALDLMessageOffset12P + (ComboName.Tag * 2))) = ALDL_Address(1)
+                ALDLBuffer((ALDLMessageOffset12P + 1 + (ComboName.Tag * 2))) = ALDL_Address(0)
             Else
-                ALDLBuffer((&H9D4E + (ComboName.Tag * 2))) = ALDL_Address(1)
-                ALDLBuffer((&H9D4F + (ComboName.Tag * 2))) = ALDL_Address(0)
+                ALDLBuffer((ALDLMessageOffset12PV102 + (ComboName.Tag * 2))) = ALDL_Address(1)
+                ALDLBuffer((ALDLMessageOffset12PV102 + 1 + (ComboName.Tag * 2))) = ALDL_Address(0)
             End If
         Else
             Dim ALDL_Address() As Byte = BitConverter.GetBytes(ALDL11P_RAM(ComboName.SelectedIndex))
-            ALDLBuffer((5534 + (ComboName.Tag * 2))) = ALDL_Address(1)
-            ALDLBuffer((5535 + (ComboName.Tag * 2))) = ALDL_Address(0)
+            ALDLBuffer((ALDLMessageOffset11P + (ComboName.Tag * 2))) = ALDL_Address(1)
+            ALDLBuffer((ALDLMessageOffset11P + 1 + (ComboName.Tag * 2))) = ALDL_Address(0)
         End If
     End Sub
     Private Sub cbbByte0_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbbByte0.SelectedIndexChanged

@@ -65,9 +65,9 @@ Partial Public Class frmALDLEditor
                 ' Each of the sixteen slots is two bytes, so slot 15 ends at &H9B1F. For this
                 ' device the buffer must hold at least 39712 bytes; for the other base it needs
                 ' 4768.
-                SelectSingleScheduleComboIndex(ComboBoxCounter, &H9B00 + (ComboBoxCounter * 2))
+                SelectSingleScheduleComboIndex(ComboBoxCounter, ALDLSchedulerOffset12P + (ComboBoxCounter * 2))
             Else
-                SelectSingleScheduleComboIndex(ComboBoxCounter, &H1280 + (ComboBoxCounter * 2))
+                SelectSingleScheduleComboIndex(ComboBoxCounter, ALDLSchedulerOffset11P + (ComboBoxCounter * 2))
             End If
             ComboBoxCounter = ComboBoxCounter + 1
         End While
@@ -178,20 +178,17 @@ Partial Public Class frmALDLEditor
                 ' goes to the lower address, which keeps the high-byte-first order the reader
                 ' expects. Only the first two bytes of the table value are stored.
                 Dim ReplaceBytes() As Byte = BitConverter.GetBytes(ALDL12P_scheduleRAM(ComboName.SelectedIndex))
-                ' 39680 is &H9B00 and 4736 below is &H1280, the same bases
-                ' PopulateSchedulerComboBoxes reads from, so change them together. For example,
-                ' slot 3 writes 39686 and 39687.
-                ALDLBuffer(39680 + (ComboName.Tag * 2)) = ReplaceBytes(1)
-                ALDLBuffer(39681 + (ComboName.Tag * 2)) = ReplaceBytes(0)
+                ALDLBuffer(ALDLSchedulerOffset12P + (ComboName.Tag * 2)) = ReplaceBytes(1)
+                ALDLBuffer(ALDLSchedulerOffset12P + 1 + (ComboName.Tag * 2)) = ReplaceBytes(0)
             Else
                 Dim ReplaceBytes() As Byte = BitConverter.GetBytes(ALDL12PV102_scheduleRAM(ComboName.SelectedIndex))
-                ALDLBuffer(39680 + (ComboName.Tag * 2)) = ReplaceBytes(1)
-                ALDLBuffer(39681 + (ComboName.Tag * 2)) = ReplaceBytes(0)
+                ALDLBuffer(ALDLSchedulerOffset12P + (ComboName.Tag * 2)) = ReplaceBytes(1)
+                ALDLBuffer(ALDLSchedulerOffset12P + 1 + (ComboName.Tag * 2)) = ReplaceBytes(0)
             End If
         Else
             Dim ReplaceBytes() As Byte = BitConverter.GetBytes(ALDL11P_scheduleRAM(ComboName.SelectedIndex))
-            ALDLBuffer(4736 + (ComboName.Tag * 2)) = ReplaceBytes(1)
-            ALDLBuffer(4737 + (ComboName.Tag * 2)) = ReplaceBytes(0)
+            ALDLBuffer(ALDLSchedulerOffset11P + (ComboName.Tag * 2)) = ReplaceBytes(1)
+            ALDLBuffer(ALDLSchedulerOffset11P + 1 + (ComboName.Tag * 2)) = ReplaceBytes(0)
         End If
     End Sub
     Private Sub cbbSchedule0_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbbSchedule0.SelectedIndexChanged

@@ -17,11 +17,11 @@ Partial Public Class frmALDLEditor
             btnWriteALDL.Enabled = False
         ElseIf DeviceCodeID_str = "$12 OSE Pro  ECM" Then
             ' OSE12P firmware below 00-00-03 cannot use this function, so both buttons are
-            ' disabled. MsgBox style 64 + 1 is the information icon with OK and Cancel.
+            ' disabled.
             If DeviceVersion = "00-00-00" Or DeviceVersion = "00-00-01" Or DeviceVersion = "00-00-02" Then
                 btnGetALDL.Enabled = False
                 btnWriteALDL.Enabled = False
-                MsgBox("This Function Is Only Supported In OSE12P Version 00-00-03 Or Greater", 64 + 1, "Version")
+                MsgBox("This Function Is Only Supported In OSE12P Version 00-00-03 Or Greater", MsgBoxStyle.Information + MsgBoxStyle.OkCancel, "Version")
             Else
                 lblECMDevice.Text = DeviceCodeID_str
                 lblECMVersion.Text = DeviceVersion

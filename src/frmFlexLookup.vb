@@ -300,45 +300,45 @@ Public Class frmFlexLookup
             'Possible Issue, OSEVer Seems To Be Specific To OSE Revsion And Not The TunerPro Cal Revision
             If OSEVer = "00-00-00" Then
                 BoolReturn = True
-                AddressOffset = 0                                   'OSE Version 1.2.0
+                AddressOffset = Flex12P000000                       'OSE Version 1.2.0
             ElseIf OSEVer = "00-00-01" Then
                 BoolReturn = True
-                AddressOffset = 4528                                '* 12P1015 7Y1 msq rev Aug23
+                AddressOffset = Flex12P000001                       '* 12P1015 7Y1 msq rev Aug23
             ElseIf OSEVer = "00-00-02" Then
                 BoolReturn = True
-                AddressOffset = 4440                                '* 12P1015 7Y bin rev Aug25
+                AddressOffset = Flex12P000002                       '* 12P1015 7Y bin rev Aug25
             ElseIf OSEVer = "00-00-03" Then                         'Out Of Left Field, Rev 3
                 BoolReturn = True
-                AddressOffset = 4439                                'OSE Version 1.8.? ' 'NO INFORMATION
+                AddressOffset = Flex12P000003                       'OSE Version 1.8.? ' 'NO INFORMATION
             ElseIf OSEVer = "00-00-04" Then
                 BoolReturn = True
-                AddressOffset = 4604                                'OSE Version Nov3
+                AddressOffset = Flex12P000004                       'OSE Version Nov3
             ElseIf OSEVer = "01-00-00" Then
                 BoolReturn = True
-                AddressOffset = 4604                                '* 12P1015 7Y bin dec01
+                AddressOffset = Flex12P010000                       '* 12P1015 7Y bin dec01
             ElseIf OSEVer = "01-00-01" Then
                 BoolReturn = True
-                AddressOffset = 4604                                '* 12P1015 7Y bin dec02
+                AddressOffset = Flex12P010001                       '* 12P1015 7Y bin dec02
             ElseIf OSEVer = "01-00-02" Then
                 BoolReturn = True
-                AddressOffset = 4604                                '* 12P1015 7Y bin dec03
+                AddressOffset = Flex12P010002                       '* 12P1015 7Y bin dec03
             ElseIf OSEVer = "01-00-03" Then
-                AddressOffset = 5329
+                AddressOffset = Flex12P010003
                 BoolReturn = True                                   '* 12P1015 7Y bin jan06
             ElseIf OSEVer = "01-00-04" Then
-                AddressOffset = 5496
+                AddressOffset = Flex12P010004
                 BoolReturn = True                                   '* 12P1015 7Y bin feb18
             ElseIf OSEVer = "01-00-05" Then
-                AddressOffset = 5507
+                AddressOffset = Flex12P010005
                 BoolReturn = True                                   '* 12P1015 7Y bin feb20
             ElseIf OSEVer = "01-01-00" Then
-                AddressOffset = 5507
+                AddressOffset = Flex12P010100
                 BoolReturn = True                                   '* 12P1015 7Y bin feb20a
             ElseIf OSEVer = "01-01-01" Then
-                AddressOffset = 5507
+                AddressOffset = Flex12P010101
                 BoolReturn = True                                   '* 12P1015 7Y bin feb20b
             ElseIf OSEVer = "01-01-02" Then
-                AddressOffset = 5507
+                AddressOffset = Flex12P010102
                 BoolReturn = True                                   '* 12P1015 7Y bin feb20c
             Else
                 AddressOffset = 0
@@ -349,13 +349,13 @@ Public Class frmFlexLookup
             '* Need To Verify If 11P Cals Have Flexible Lookup Function, Not In ScanMaster Version Before v1.8
             If OSEVer = "01-00-02" Then
                 BoolReturn = True
-                AddressOffset = 31492
+                AddressOffset = Flex11P010002
             ElseIf OSEVer = "01-00-03" Then
                 BoolReturn = True
-                AddressOffset = 31492
+                AddressOffset = Flex11P010003
             ElseIf OSEVer = "01-00-04" Then
                 BoolReturn = True
-                AddressOffset = 31492
+                AddressOffset = Flex11P010004
             Else
                 AddressOffset = 0
                 'Don't Know Of Adding PVS Yet
@@ -741,12 +741,12 @@ Public Class frmFlexLookup
             If OSEType.Contains("12P") Then
                 ' Masks bits 6-7, shifts them down and adds one: a byte of 128 gives 2+1 = 3. The
                 ' result runs 1-4, while the conversions handle 1, 2 and 3.
-                MAP1 = ((CalBuffer(12) And 192) / 64) + 1
-                MAP2 = ((CalBuffer(16) And 192) / 64) + 1
+                MAP1 = ((CalBuffer(Flex12PMAPA) And 192) / 64) + 1
+                MAP2 = ((CalBuffer(Flex12PMAPB) And 192) / 64) + 1
             Else
                 '"OSE11Pro Cal "
-                MAP1 = ((CalBuffer(24579) And 192) / 64) + 1
-                MAP2 = ((CalBuffer(24680) And 192) / 64) + 1
+                MAP1 = ((CalBuffer(Flex11PMAPA) And 192) / 64) + 1
+                MAP2 = ((CalBuffer(Flex11PMAPB) And 192) / 64) + 1
             End If
             ' Two matching settings are taken as the answer; otherwise the user is asked.
             If MAP1 = MAP2 Then

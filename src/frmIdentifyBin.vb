@@ -21,8 +21,8 @@ Public Class frmIdentifyBin
         lblSize.Text = Bin.Length & " Bytes"
         If Bin.Length = 131072 Then
             lblBCC.Text = System.Text.Encoding.Default.GetString(Bin, &HE04, 4)
-            lblVariant.Text = System.Text.Encoding.Default.GetString(Bin, &H4000, 6)
-            lblProgramID.Text = System.Text.Encoding.Default.GetString(Bin, &H2080, 10)
+            lblVariant.Text = System.Text.Encoding.Default.GetString(Bin, PCMCalValidate, 6)
+            lblProgramID.Text = System.Text.Encoding.Default.GetString(Bin, PCMTypeAddress, 10)
             If FlashPCMName(lblProgramID.Text) <> "" Then lblVehicle.Text = FlashPCMName(lblProgramID.Text)
             DetailsBoxUpdate("Yellow", "Identified " & lblFileName.Text & ": " & lblProgramID.Text & ", " & lblVehicle.Text)
         Else

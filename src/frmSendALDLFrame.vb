@@ -96,7 +96,7 @@ Public Class frmSendALDLFrame
             'PCM tx frame info limit. ALDL framesize is increased by 3 to give true frame size
             If TxFrame(1) < 85 Then
                 ' 85 is 0x55, the smallest length byte, which gives a 3-byte frame.
-                MsgBox("Check number of bytes, it must be 0x55 or greater", 1, "Error")
+                MsgBox("Check number of bytes, it must be 0x55 or greater", MsgBoxStyle.OkCancel, "Error")
             Else
                 'If Checked then automatically calculate the CheckSum otherwise take it as having been input with the frame already
                 If chkAutoCalculateCS.Checked = True Then
