@@ -428,8 +428,8 @@ Public Class frmFlexLookup
                 AxisMaxUnits = "%"
                 AxisMinUnits = "%"
             Case "KPH"
-                AxisMin = System.Math.Round(CType(CalBuffer(PageNumber * 169 + AddressOffset + Offset), Decimal), 2)
-                AxisMax = System.Math.Round(CType(CalBuffer(PageNumber * 169 + AddressOffset + (Offset + 1)), Decimal), 2)
+                AxisMin = System.Math.Round(CalBuffer(PageNumber * 169 + AddressOffset + Offset), 2)
+                AxisMax = System.Math.Round(CalBuffer(PageNumber * 169 + AddressOffset + (Offset + 1)), 2)
                 AxisMaxUnits = "KPH"
                 AxisMinUnits = "KPH"
             Case "Baro"
@@ -440,8 +440,8 @@ Public Class frmFlexLookup
                 AxisMaxUnits = "kPa"
                 AxisMinUnits = "kPa"
             Case "Knock"
-                AxisMin = System.Math.Round(CType(CalBuffer(PageNumber * 169 + AddressOffset + Offset), Decimal), 2)
-                AxisMax = System.Math.Round(CType(CalBuffer(PageNumber * 169 + AddressOffset + (Offset + 1)), Decimal), 2)
+                AxisMin = System.Math.Round(CalBuffer(PageNumber * 169 + AddressOffset + Offset), 2)
+                AxisMax = System.Math.Round(CalBuffer(PageNumber * 169 + AddressOffset + (Offset + 1)), 2)
                 AxisMaxUnits = "Counts"
                 AxisMinUnits = "Counts"
             Case "Battery Voltage"
@@ -495,8 +495,8 @@ Public Class frmFlexLookup
                 ' The OK/Cancel choice is not read; the raw byte is shown either way.
                 MsgBox("Unable To Determine Min/Max Units Conversion, Using Raw Value", MsgBoxStyle.Exclamation + MsgBoxStyle.OkCancel, "Conversion Error")
                 DetailsBoxUpdate("Blue", "Unable To Determine Min/Max Units Conversion For " & ComboName)
-                AxisMin = System.Math.Round(CType(CalBuffer(PageNumber * 169 + AddressOffset + Offset), Decimal), 2)
-                AxisMax = System.Math.Round(CType(CalBuffer(PageNumber * 169 + AddressOffset + (Offset + 1)), Decimal), 2)
+                AxisMin = System.Math.Round(CalBuffer(PageNumber * 169 + AddressOffset + Offset), 2)
+                AxisMax = System.Math.Round(CalBuffer(PageNumber * 169 + AddressOffset + (Offset + 1)), 2)
                 AxisMaxUnits = "Raw"
                 AxisMinUnits = "Raw"
         End Select
@@ -591,8 +591,8 @@ Public Class frmFlexLookup
                     ByRef AxisUnits As String)
         Select Case ComboName
             Case "RPM"
-                AxisMin = Math.Round(CType(0, Decimal), 2)
-                AxisMax = Math.Round(CType((255 * 25), Decimal), 2)
+                AxisMin = Math.Round(0, 2)
+                AxisMax = Math.Round(255 * 25, 2)
                 AxisUnits = "RPM"
             Case "MAP"
                 '1 Bar = 14.5038 PSI, 1 PSI = 6.89475729 kPa, Sensors return Data in kPa
@@ -602,7 +602,7 @@ Public Class frmFlexLookup
                     AxisMax = Math.Round(10.354 + (0.369 * 255), 1)
                     AxisUnits = "kPa"
                 ElseIf MAPSensor = "2" Then                                     'MPX4115A
-                    AxisMin = Math.Round(CDbl(8), 1)
+                    AxisMin = Math.Round(8, 1)
                     AxisMax = Math.Round(8 + (0.781 * 255), 1)
                     AxisUnits = "kPa"
                 ElseIf MAPSensor = "3" Then                                     'MPX4250AP
@@ -611,70 +611,70 @@ Public Class frmFlexLookup
                     AxisUnits = "kPa"
                 End If
             Case "CTS"
-                AxisMin = Math.Round(CDbl(-40), 2)
+                AxisMin = Math.Round(-40, 2)
                 ' 0.7490196078431373*255 is 191, so the range is -40 to 151.
                 AxisMax = Math.Round((0.7490196078431373 * 255) - 40, 2)
                 AxisUnits = "DegC"
             Case "MAT"
-                AxisMin = Math.Round(CDbl(-40), 2)
+                AxisMin = Math.Round(-40, 2)
                 AxisMax = Math.Round((0.7490196078431373 * 255) - 40, 2)
                 AxisUnits = "DegC"
             Case "TPS"
-                AxisMin = Math.Round(CDbl(0), 2)
+                AxisMin = Math.Round(0, 2)
                 AxisMax = Math.Round(0.39215686274509803 * 255, 2)
                 AxisUnits = "%"
             Case "KPH"
-                AxisMin = Math.Round(CType(0, Decimal), 2)
-                AxisMax = Math.Round(CType(255, Decimal), 2)
+                AxisMin = Math.Round(0, 2)
+                AxisMax = Math.Round(255, 2)
                 AxisUnits = "KPH"
             Case "Baro"
                 AxisMin = Math.Round(10.354, 3)
                 AxisMax = Math.Round(10.354 + (0.369 * 255), 3)
                 AxisUnits = "kPa"
             Case "Knock"
-                AxisMin = Math.Round(CType(0, Decimal), 2)
-                AxisMax = Math.Round(CType(255, Decimal), 2)
+                AxisMin = Math.Round(0, 2)
+                AxisMax = Math.Round(255, 2)
                 AxisUnits = "Counts"
             Case "Battery Voltage"
-                AxisMin = Math.Round(CDbl(0), 2)
+                AxisMin = Math.Round(0, 2)
                 AxisMax = Math.Round(25.5, 2)
                 AxisUnits = "Volts"
             Case "Boost Multiplier"
-                AxisMin = Math.Round(CDbl(0), 2)
-                AxisMax = Math.Round(CDbl(100), 2)
+                AxisMin = Math.Round(0, 2)
+                AxisMax = Math.Round(100, 2)
                 AxisUnits = "%"
             Case "Target AFR"
-                AxisMin = Math.Round(CDbl(0), 2)
+                AxisMin = Math.Round(0, 2)
                 AxisMax = Math.Round(25.5, 2)
                 AxisUnits = ":1 AFR"
             Case "Wideband AFR"
-                AxisMin = Math.Round(CDbl(0), 2)
+                AxisMin = Math.Round(0, 2)
                 AxisMax = Math.Round(25.5, 2)
                 AxisUnits = ":1 AFR"
             Case "Charge Temp"
-                AxisMin = Math.Round(CDbl(-40), 2)
+                AxisMin = Math.Round(-40, 2)
                 AxisMax = Math.Round((0.7490196078431373 * 255) - 40, 2)
                 AxisUnits = "DegC"
             Case "Flex A DC %"
-                AxisMin = Math.Round(CDbl(0), 2)
-                AxisMax = Math.Round(CDbl(100), 2)
+                AxisMin = Math.Round(0, 2)
+                AxisMax = Math.Round(100, 2)
                 AxisUnits = "%"
             Case "Flex B DC %"
-                AxisMin = Math.Round(CDbl(0), 2)
-                AxisMax = Math.Round(CDbl(100), 2)
+                AxisMin = Math.Round(0, 2)
+                AxisMax = Math.Round(100, 2)
                 AxisUnits = "%"
             Case "Flex C DC %"
-                AxisMin = Math.Round(CDbl(0), 2)
-                AxisMax = Math.Round(CDbl(100), 2)
+                AxisMin = Math.Round(0, 2)
+                AxisMax = Math.Round(100, 2)
                 AxisUnits = "%"
             Case "Flex D DC %"
-                AxisMin = Math.Round(CDbl(0), 2)
-                AxisMax = Math.Round(CDbl(100), 2)
+                AxisMin = Math.Round(0, 2)
+                AxisMax = Math.Round(100, 2)
                 AxisUnits = "%"
             Case Else
                 DetailsBoxUpdate("Blue", "Unable To Determine Min/Max Units Conversion For " & ComboName)
-                AxisMin = Math.Round(CType(0, Decimal), 2)
-                AxisMax = Math.Round(CType(255, Decimal), 2)
+                AxisMin = Math.Round(0, 2)
+                AxisMax = Math.Round(255, 2)
                 AxisUnits = "Raw"
         End Select
     End Sub

@@ -35,7 +35,7 @@ Public Class frmPatchNVRAM
             lblFileName.Text = System.IO.Path.GetFileName(ModeTenFileDialog.FileName)
             fInfo = New System.IO.FileInfo(ModeTenFileDialog.FileName)
             BinFileSize = fInfo.Length
-            Call DetailsBoxUpdate("Yellow", "File Size Is " & CStr(BinFileSize) & " Bytes")
+            Call DetailsBoxUpdate("Yellow", "File Size Is " & BinFileSize & " Bytes")
             BinFileCheckOK = False
 
             ' Only an exact 131072-byte (128 KB) file passes. Every search offset below lies
