@@ -1691,19 +1691,19 @@ Module ProgramFunctions
     ''' InitFlashAddress set the range and address read here.
     ''' </summary>
     Function CheckSumSelectedFile()
-        Dim myvalue As Integer
+        Dim Sum As Integer
         For i As Integer = CheckSumStart To CheckSumStop
-            myvalue = myvalue + WriteBin(i)
+            Sum = Sum + WriteBin(i)
             ' One subtraction is enough, because the total is at most &HFFFF before each add and
             ' one byte adds at most &HFF.
-            If myvalue > &HFFFF Then
-                myvalue = myvalue - &H10000
+            If Sum > &HFFFF Then
+                Sum = Sum - &H10000
             End If
         Next
-        ' GetBytes returns the low byte first on Windows, so myselection(0) is the low byte and
-        ' myselection(1) is the high byte.
-        Dim myselection = BitConverter.GetBytes(myvalue)
-        If (myselection(1) = WriteBin(CheckSumAddress) And myselection(0) = WriteBin(CheckSumAddress + 1)) Then
+        ' GetBytes returns the low byte first on Windows, so SumBytes(0) is the low byte and
+        ' SumBytes(1) is the high byte.
+        Dim SumBytes = BitConverter.GetBytes(Sum)
+        If (SumBytes(1) = WriteBin(CheckSumAddress) And SumBytes(0) = WriteBin(CheckSumAddress + 1)) Then
             DetailsBoxUpdate("Yellow", "CheckSum of selected file matches the stored value")
             Return True
         Else

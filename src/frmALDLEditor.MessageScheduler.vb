@@ -118,9 +118,6 @@ Partial Public Class frmALDLEditor
     Private Sub SelectSingleScheduleComboIndex(ByVal ItemToSelect As Integer, ByVal AddressOffset As Integer)
         Dim i
         Dim scheduleCounter As Integer
-
-        Dim ByteHigh As Byte
-        Dim ByteLow As Byte
         For Each i In MessageScheduler.Controls
             If (TypeOf (i) Is ComboBox) Then
                 If (i.tag = ItemToSelect) Then
@@ -153,8 +150,6 @@ Partial Public Class frmALDLEditor
                         End If
                     Else
                         While Not ((scheduleCounter = ALDL11P_scheduleRAM.Length) Or (scheduleCounter = i.Items.Count))
-                            ByteHigh = (ALDLBuffer(AddressOffset))
-                            ByteLow = (ALDLBuffer(AddressOffset + 1))
                             If (ALDL11P_scheduleRAM(scheduleCounter) = (ALDLBuffer(AddressOffset) * &H100 + ALDLBuffer(AddressOffset + 1))) Then
                                 i.SelectedIndex = scheduleCounter
                             End If

@@ -507,8 +507,8 @@ Public Class frmFlexLookup
     ''' Inverse of CalcMinMax: turns a display value back into the byte stored in the cal.
     ''' Math.Round defaults to round-half-to-even, so 50% duty gives 127.5 and is stored as 128. A
     ''' byte outside 0-255, e.g. 7000 RPM giving 280, throws OverflowException on the Byte
-    ''' assignment. The Catch then shows the valid range from CalcMinMax2, and ByteToSave keeps the
-    ''' value it came in with.
+    ''' assignment. The Catch then shows the valid range from CalcValidRange, and ByteToSave keeps
+    ''' the value it came in with.
     ''' </summary>
     Sub DeCalcMinMax(ByVal ComboName As String, _
                     ByRef DisplayFormattedInteger As Double, _
@@ -574,7 +574,7 @@ Public Class frmFlexLookup
             Dim tmpAxisMin As Double
             Dim tmpAxisMax As Double
             Dim tmpAxisUnits As String = ""
-            CalcMinMax2(ComboName, tmpAxisMin, tmpAxisMax, tmpAxisUnits)        'Short Break, Retrieve The Values And Print Them To User
+            CalcValidRange(ComboName, tmpAxisMin, tmpAxisMax, tmpAxisUnits)        'Short Break, Retrieve The Values And Print Them To User
             MsgBox("Please Select A Value Between " & tmpAxisMin & " and " & _
                    tmpAxisMax & tmpAxisUnits, MsgBoxStyle.Information + MsgBoxStyle.OkCancel, "Invalid Data")
         End Try
@@ -585,7 +585,7 @@ Public Class frmFlexLookup
     ''' in DeCalcMinMax. It reads no cal data. MAP sensor 1 gives 10.4 to 104.4 kPa, sensor 2 8 to
     ''' about 207.2, and sensor 3 2.2 to 313.3.
     ''' </summary>
-    Sub CalcMinMax2(ByVal ComboName As String, _
+    Sub CalcValidRange(ByVal ComboName As String, _
                     ByRef AxisMin As Double, _
                     ByRef AxisMax As Double, _
                     ByRef AxisUnits As String)
@@ -1081,7 +1081,7 @@ Public Class frmFlexLookup
         '* Version One: Read The Calibration File And Gather The Information From There.
         '* Version Two: Change It To Allow The User To Modify The XDF Inside The Calibration File.
         '* CHALLENGES: Does Tunerpro Rewrite The Cal? What To Do With An Uneven Grid From The Cal.
-        Dim blah As Boolean = False             'True When A TunerPro V4 XDF Is Being Modified
+        Dim IsTunerProV4 As Boolean = False     'True When A TunerPro V4 XDF Is Being Modified
         Try
             DetailsBoxUpdate("Blue", "Open A XDF File")
             Dim fsCalFile As New OpenFileDialog
@@ -1102,7 +1102,6 @@ Public Class frmFlexLookup
                     Dim WriteToFile As Boolean = False                  'True False Value To Tell Us When To Write To File
                     Dim ParsedLine As String                            'Hold The Line Read From The XDF
                     Dim TypeIydx As Integer = 0                         'To Identify The WhichPage And XY Output Info To Modify
-                    Dim TunerPro_Iydx As Integer = 0                    'Register Version Of TunerPro By XDF Usage
                     'Progressbar Setup To Show That Work Is Being Done
                     ProgressBar1.Style = ProgressBarStyle.Continuous
                     ProgressBar1.Minimum = 0
@@ -1121,12 +1120,12 @@ Public Class frmFlexLookup
                         If RegulateIydx > 500 Then                      'Change Back To A Managable Value
                             RegulateIydx = 0
                         End If
-                        ' The V4 marker also sets blah, which selects the V4 line formats below; a
-                        ' V5 file never sets it.
+                        ' The V4 marker also sets IsTunerProV4, which selects the V4 line formats
+                        ' below; a V5 file never sets it.
                         If ParsedLine = "DO NOT HAND EDIT!!!! (Trust me)" Then      'Find The Beginning Of The Commented Cal Area For TP4
                             DetailsBoxUpdate("Yellow", "TP4 XDF Selected")
                             WriteToFile = True                                      'Yep It Should Be Written
-                            blah = True                                             'This Is A TunerPro V4 XDF.
+                            IsTunerProV4 = True                                     'This Is A TunerPro V4 XDF.
                         ElseIf ParsedLine.Contains("<XDFFORMAT version=") = True Then   'In TP5 Each Definition On Single Line
                             DetailsBoxUpdate("Yellow", "TP5 XDF Selected")
                             WriteToFile = True                                      'Yep It Should Be Written
@@ -1139,7 +1138,7 @@ Public Class frmFlexLookup
                             '* DOES NOT ACCOUNT FOR MULTIPLE CALS OR MULTIPLE DEFINITIONS IN A SINGLE XDF YET
                             If ParsedLine.Contains("Flexible Lookup Table A") = True Then   'Flex Table A
                                 TypeIydx = 0
-                                If blah Then                                        'Pre-TP5 XDF, Write Changes On Single Line
+                                If IsTunerProV4 Then                                'Pre-TP5 XDF, Write Changes On Single Line
                                     ParsedLine = "    040005 Title            =" & ControlChars.Quote & "Flex - Flexible Lookup Table A - Duty Cycle vs " & YAxisName(TypeIydx) & " and " & XAxisName(TypeIydx) & ControlChars.Quote
                                 Else
                                     ParsedLine = "    <title>Flex - Flexible Lookup Table A - Duty Cycle vs " & YAxisName(TypeIydx) & " and " & XAxisName(TypeIydx) & "</title>"
@@ -1147,7 +1146,7 @@ Public Class frmFlexLookup
                                 DetailsBoxUpdate("Yellow", "Found Flex Table A Data")
                             ElseIf ParsedLine.Contains("Flexible Lookup Table B") = True Then
                                 TypeIydx = 1
-                                If blah Then
+                                If IsTunerProV4 Then
                                     ParsedLine = "    040005 Title            =" & ControlChars.Quote & "Flex - Flexible Lookup Table B - Duty Cycle vs " & YAxisName(TypeIydx) & " and " & XAxisName(TypeIydx) & ControlChars.Quote
                                 Else
                                     ParsedLine = "    <title>Flex - Flexible Lookup Table B - Duty Cycle vs " & YAxisName(TypeIydx) & " and " & XAxisName(TypeIydx) & "</title>"
@@ -1155,7 +1154,7 @@ Public Class frmFlexLookup
                                 DetailsBoxUpdate("Yellow", "Found Flex Table B Data")
                             ElseIf ParsedLine.Contains("Flexible Lookup Table C") = True Then
                                 TypeIydx = 2
-                                If blah Then
+                                If IsTunerProV4 Then
                                     ParsedLine = "    040005 Title            =" & ControlChars.Quote & "Flex - Flexible Lookup Table C - Duty Cycle vs " & YAxisName(TypeIydx) & " and " & XAxisName(TypeIydx) & ControlChars.Quote
                                 Else
                                     ParsedLine = "    <title>Flex - Flexible Lookup Table C - Duty Cycle vs " & YAxisName(TypeIydx) & " and " & XAxisName(TypeIydx) & "</title>"
@@ -1163,7 +1162,7 @@ Public Class frmFlexLookup
                                 DetailsBoxUpdate("Yellow", "Found Flex Table C Data")
                             ElseIf ParsedLine.Contains("Flexible Lookup Table D") = True Then
                                 TypeIydx = 3
-                                If blah Then
+                                If IsTunerProV4 Then
                                     ParsedLine = "    040005 Title            =" & ControlChars.Quote & "Flex - Flexible Lookup Table D - Duty Cycle vs " & YAxisName(TypeIydx) & " and " & XAxisName(TypeIydx) & ControlChars.Quote
                                 Else
                                     ParsedLine = "    <title>Flex - Flexible Lookup Table D - Duty Cycle vs " & YAxisName(TypeIydx) & " and " & XAxisName(TypeIydx) & "</title>"
@@ -1171,7 +1170,7 @@ Public Class frmFlexLookup
                                 DetailsBoxUpdate("Yellow", "Found Flex Table D Data")
                             End If
                             XDFOutput += ParsedLine & vbNewLine
-                            If blah Then                                            'TP4 Version Of Same Function.
+                            If IsTunerProV4 Then                                    'TP4 Version Of Same Function.
                                 ' Copies lines up to and including %%END%%. If the stream ends
                                 ' first, ReadLine returns Nothing, Contains throws, and the outer
                                 ' Catch reports the error.
@@ -1373,20 +1372,18 @@ Public Class frmFlexLookup
     Sub GatherPageDetails()
         '* Gather All Pages Of Data Into The Public Variables
         Dim iCount As Integer = 0
-        ' EventSender stays Nothing; the click handlers do not read sender or e.
-        Dim EventSender As Object
-        rdFlexA_Click(EventSender, New EventArgs())             'Flex A
+        rdFlexA_Click(Nothing, New EventArgs())                 'Flex A
         GatherThePage(iCount)
         'Gather Details On All Four Pages (OSE12Pro Cal), Only The FIRST Page (OSE11Pro Cal)
         If OSEType = "OSE12Pro Cal " Then
             iCount = iCount + 1
-            rdFlexB_Click(EventSender, New EventArgs())         'Flex B
+            rdFlexB_Click(Nothing, New EventArgs())             'Flex B
             GatherThePage(iCount)
             iCount = iCount + 1
-            rdFlexC_Click(EventSender, New EventArgs())         'Flex C
+            rdFlexC_Click(Nothing, New EventArgs())             'Flex C
             GatherThePage(iCount)
             iCount = iCount + 1
-            rdFlexD_Click(EventSender, New EventArgs())         'Flex D
+            rdFlexD_Click(Nothing, New EventArgs())             'Flex D
             GatherThePage(iCount)
         End If
     End Sub

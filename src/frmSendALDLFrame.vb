@@ -255,7 +255,6 @@ Public Class frmSendALDLFrame
         Dim FrameSize As Integer
         Dim ct As Integer 'for loop counter
         Dim TimeOutms As Integer
-        Dim Timecount As Integer
 
         RetryCount = 0
         FrameSize = 0
@@ -270,7 +269,6 @@ Public Class frmSendALDLFrame
             ' This sets an absolute deadline on the running stopwatch, ECMCommTimeout * 5 ms from
             ' now.
             TimeOutms = stopWatch.ElapsedMilliseconds + My.Settings.ECMCommTimeout * 5
-            Timecount = stopWatch.ElapsedMilliseconds
             Do Until RxFrameReady Or TimeOutms <= stopWatch.ElapsedMilliseconds Or CSError
                 System.Windows.Forms.Application.DoEvents() 'give some processor time away
             Loop
@@ -336,10 +334,8 @@ Public Class frmSendALDLFrame
         '---------------------------------------
 
         Dim d As DateTime
-        Dim s As String
 
         d = DateTime.Now
-        s = d.ToString("yyyyMMdd-HHmmss.fff")
 
         ' SelectionColor must be set before AppendText so the new line takes that colour.
         rtbDetails.AppendText(d.ToString("HH:mm:ss.fff") & "     " & Message & vbCrLf)
