@@ -92,7 +92,7 @@ Public Class frmFlexLookup
                     ' the Catch below. The read happens before the size check.
                     reader.Read(CalBuffer, 0, CurFile.Length)       'Fun Stuff :)
                 End Using
-                Dim tmpIydx As Integer
+                Dim tmpIndex As Integer
                 OSEIndex = 0
                 ' Only these four file sizes are scanned. Any other size leaves OSEIndex at 0 and
                 ' ends in the "Unable To Identify" message.
@@ -100,21 +100,21 @@ Public Class frmFlexLookup
                         Or CurFile.Length = 16384 Or CurFile.Length = 65536 Then
                     ' Tries every byte offset for the 12-character signature. OSEIndex stays 0
                     ' until a match, so the loop ends at the first match or at the last byte.
-                    Do Until tmpIydx = CurFile.Length - 1 Or OSEIndex <> 0    'Keep looking until end of file or Index found
+                    Do Until tmpIndex = CurFile.Length - 1 Or OSEIndex <> 0   'Keep looking until end of file or Index found
                         'Verify If This Is A Valid Calibration File
-                        If New String(System.Text.Encoding.Default.GetChars(CalBuffer, tmpIydx, 12)) = "OSE11Pro Cal" Or _
-                            New String(System.Text.Encoding.Default.GetChars(CalBuffer, tmpIydx, 12)) = "OSE12Pro Cal" Then
-                            OSEIndex = tmpIydx
+                        If New String(System.Text.Encoding.Default.GetChars(CalBuffer, tmpIndex, 12)) = "OSE11Pro Cal" Or _
+                            New String(System.Text.Encoding.Default.GetChars(CalBuffer, tmpIndex, 12)) = "OSE12Pro Cal" Then
+                            OSEIndex = tmpIndex
                             ' Takes 13 characters, one past the signature. The later comparisons
                             ' against "OSE12Pro Cal " with a trailing space match only when that
                             ' byte is a space.
-                            OSEType = New String(System.Text.Encoding.Default.GetChars(CalBuffer, tmpIydx, 13))
+                            OSEType = New String(System.Text.Encoding.Default.GetChars(CalBuffer, tmpIndex, 13))
                             ' BitConverter.ToString gives the three bytes after the type as
                             ' dash-separated hex: 01 00 02 becomes "01-00-02". FindAddressOffset
                             ' matches on that exact text.
-                            OSEVer = System.BitConverter.ToString(CalBuffer, tmpIydx + 13, 3)
+                            OSEVer = System.BitConverter.ToString(CalBuffer, tmpIndex + 13, 3)
                         End If
-                        tmpIydx += 1
+                        tmpIndex += 1
                     Loop
                 End If
                 If OSEIndex = 0 Then
@@ -1101,24 +1101,24 @@ Public Class frmFlexLookup
                     Dim XDFOutput As String = ""                        'Holds The Modified XDF Data
                     Dim WriteToFile As Boolean = False                  'True False Value To Tell Us When To Write To File
                     Dim ParsedLine As String                            'Hold The Line Read From The XDF
-                    Dim TypeIydx As Integer = 0                         'To Identify The WhichPage And XY Output Info To Modify
+                    Dim PageIndex As Integer = 0                        'To Identify The WhichPage And XY Output Info To Modify
                     'Progressbar Setup To Show That Work Is Being Done
                     ProgressBar1.Style = ProgressBarStyle.Continuous
                     ProgressBar1.Minimum = 0
-                    ' RegulateIydx wraps after 500 and is divided by 10, so Value never exceeds
+                    ' LineIndex wraps after 500 and is divided by 10, so Value never exceeds
                     ' this maximum of 50. A larger Value would throw.
                     ProgressBar1.Maximum = (50)                         'Current Coded Pindump/MAPus File Will Have This Many Entries
-                    Dim RegulateIydx As Integer = 0                     'Loop Version Of The Iydx
-                    ProgressBar1.Value = RegulateIydx
+                    Dim LineIndex As Integer = 0                        'Loop Version Of The LineIndex
+                    ProgressBar1.Value = LineIndex
                     While Not reader.EndOfStream                        'Start Reading Through The Lines
                         ParsedLine = reader.ReadLine()                  'Always Read A Line
-                        If RegulateIydx Mod 10 <> 0 Then
+                        If LineIndex Mod 10 <> 0 Then
                             'Update The Progress Bar With The Change In Lines
-                            ProgressBar1.Value = RegulateIydx / 10
+                            ProgressBar1.Value = LineIndex / 10
                         End If
-                        RegulateIydx = RegulateIydx + 1                 'Add 1 To Iydx Each Loop
-                        If RegulateIydx > 500 Then                      'Change Back To A Managable Value
-                            RegulateIydx = 0
+                        LineIndex = LineIndex + 1                       'Add 1 To LineIndex Each Loop
+                        If LineIndex > 500 Then                         'Change Back To A Managable Value
+                            LineIndex = 0
                         End If
                         ' The V4 marker also sets IsTunerProV4, which selects the V4 line formats
                         ' below; a V5 file never sets it.
@@ -1132,40 +1132,40 @@ Public Class frmFlexLookup
                         End If
                         ' The first line naming a flexible lookup table is taken as the title line
                         ' and replaced whole. The table letter in it picks the page index
-                        ' TypeIydx. A line with no A-D letter keeps its text and the previous
-                        ' TypeIydx.
+                        ' PageIndex. A line with no A-D letter keeps its text and the previous
+                        ' PageIndex.
                         If ParsedLine.Contains("Flexible Lookup Table") = True Then     'Found Something We Need To Identify
                             '* DOES NOT ACCOUNT FOR MULTIPLE CALS OR MULTIPLE DEFINITIONS IN A SINGLE XDF YET
                             If ParsedLine.Contains("Flexible Lookup Table A") = True Then   'Flex Table A
-                                TypeIydx = 0
+                                PageIndex = 0
                                 If IsTunerProV4 Then                                'Pre-TP5 XDF, Write Changes On Single Line
-                                    ParsedLine = "    040005 Title            =" & ControlChars.Quote & "Flex - Flexible Lookup Table A - Duty Cycle vs " & YAxisName(TypeIydx) & " and " & XAxisName(TypeIydx) & ControlChars.Quote
+                                    ParsedLine = "    040005 Title            =" & ControlChars.Quote & "Flex - Flexible Lookup Table A - Duty Cycle vs " & YAxisName(PageIndex) & " and " & XAxisName(PageIndex) & ControlChars.Quote
                                 Else
-                                    ParsedLine = "    <title>Flex - Flexible Lookup Table A - Duty Cycle vs " & YAxisName(TypeIydx) & " and " & XAxisName(TypeIydx) & "</title>"
+                                    ParsedLine = "    <title>Flex - Flexible Lookup Table A - Duty Cycle vs " & YAxisName(PageIndex) & " and " & XAxisName(PageIndex) & "</title>"
                                 End If
                                 DetailsBoxUpdate("Yellow", "Found Flex Table A Data")
                             ElseIf ParsedLine.Contains("Flexible Lookup Table B") = True Then
-                                TypeIydx = 1
+                                PageIndex = 1
                                 If IsTunerProV4 Then
-                                    ParsedLine = "    040005 Title            =" & ControlChars.Quote & "Flex - Flexible Lookup Table B - Duty Cycle vs " & YAxisName(TypeIydx) & " and " & XAxisName(TypeIydx) & ControlChars.Quote
+                                    ParsedLine = "    040005 Title            =" & ControlChars.Quote & "Flex - Flexible Lookup Table B - Duty Cycle vs " & YAxisName(PageIndex) & " and " & XAxisName(PageIndex) & ControlChars.Quote
                                 Else
-                                    ParsedLine = "    <title>Flex - Flexible Lookup Table B - Duty Cycle vs " & YAxisName(TypeIydx) & " and " & XAxisName(TypeIydx) & "</title>"
+                                    ParsedLine = "    <title>Flex - Flexible Lookup Table B - Duty Cycle vs " & YAxisName(PageIndex) & " and " & XAxisName(PageIndex) & "</title>"
                                 End If
                                 DetailsBoxUpdate("Yellow", "Found Flex Table B Data")
                             ElseIf ParsedLine.Contains("Flexible Lookup Table C") = True Then
-                                TypeIydx = 2
+                                PageIndex = 2
                                 If IsTunerProV4 Then
-                                    ParsedLine = "    040005 Title            =" & ControlChars.Quote & "Flex - Flexible Lookup Table C - Duty Cycle vs " & YAxisName(TypeIydx) & " and " & XAxisName(TypeIydx) & ControlChars.Quote
+                                    ParsedLine = "    040005 Title            =" & ControlChars.Quote & "Flex - Flexible Lookup Table C - Duty Cycle vs " & YAxisName(PageIndex) & " and " & XAxisName(PageIndex) & ControlChars.Quote
                                 Else
-                                    ParsedLine = "    <title>Flex - Flexible Lookup Table C - Duty Cycle vs " & YAxisName(TypeIydx) & " and " & XAxisName(TypeIydx) & "</title>"
+                                    ParsedLine = "    <title>Flex - Flexible Lookup Table C - Duty Cycle vs " & YAxisName(PageIndex) & " and " & XAxisName(PageIndex) & "</title>"
                                 End If
                                 DetailsBoxUpdate("Yellow", "Found Flex Table C Data")
                             ElseIf ParsedLine.Contains("Flexible Lookup Table D") = True Then
-                                TypeIydx = 3
+                                PageIndex = 3
                                 If IsTunerProV4 Then
-                                    ParsedLine = "    040005 Title            =" & ControlChars.Quote & "Flex - Flexible Lookup Table D - Duty Cycle vs " & YAxisName(TypeIydx) & " and " & XAxisName(TypeIydx) & ControlChars.Quote
+                                    ParsedLine = "    040005 Title            =" & ControlChars.Quote & "Flex - Flexible Lookup Table D - Duty Cycle vs " & YAxisName(PageIndex) & " and " & XAxisName(PageIndex) & ControlChars.Quote
                                 Else
-                                    ParsedLine = "    <title>Flex - Flexible Lookup Table D - Duty Cycle vs " & YAxisName(TypeIydx) & " and " & XAxisName(TypeIydx) & "</title>"
+                                    ParsedLine = "    <title>Flex - Flexible Lookup Table D - Duty Cycle vs " & YAxisName(PageIndex) & " and " & XAxisName(PageIndex) & "</title>"
                                 End If
                                 DetailsBoxUpdate("Yellow", "Found Flex Table D Data")
                             End If
@@ -1176,46 +1176,46 @@ Public Class frmFlexLookup
                                 ' Catch reports the error.
                                 Do Until ParsedLine.Contains("%%END%%") = True
                                     ParsedLine = reader.ReadLine()                  'Always Read A Line
-                                    If RegulateIydx Mod 10 <> 0 Then                'Loop Version Of The Iydx
-                                        ProgressBar1.Value = RegulateIydx / 10      'Update The Progress Bar With The Change In Lines
+                                    If LineIndex Mod 10 <> 0 Then                   'Loop Version Of The LineIndex
+                                        ProgressBar1.Value = LineIndex / 10         'Update The Progress Bar With The Change In Lines
                                     End If
-                                    RegulateIydx = RegulateIydx + 1                 'Add 1 To Iydx Each Loop
-                                    If RegulateIydx > 500 Then                      'Change Back To A Managable Value
-                                        RegulateIydx = 0
+                                    LineIndex = LineIndex + 1                       'Add 1 To LineIndex Each Loop
+                                    If LineIndex > 500 Then                         'Change Back To A Managable Value
+                                        LineIndex = 0
                                     End If
                                     If ParsedLine.Contains("040320 XUnits") = True Then 'All Commented Area On Same Line. 
-                                        ParsedLine = "    040320 XUnits           =" & ControlChars.Quote & XUnits(TypeIydx) & ControlChars.Quote
+                                        ParsedLine = "    040320 XUnits           =" & ControlChars.Quote & XUnits(PageIndex) & ControlChars.Quote
                                     ElseIf ParsedLine.Contains("040325 YUnits") = True Then
-                                        ParsedLine = "    040325 YUnits           =" & ControlChars.Quote & YUnits(TypeIydx) & ControlChars.Quote
+                                        ParsedLine = "    040325 YUnits           =" & ControlChars.Quote & YUnits(PageIndex) & ControlChars.Quote
                                     ElseIf ParsedLine.Contains("040350 XLabels") = True Then    'Adjust For The Updated XAxis Config Data
                                         Dim XDigit As Double                        'Single Incrementation Value
                                         Dim XTick As Integer                        'Hold The Value Of The Written Tick
                                         ' Nine X labels: the min, seven evenly spaced steps
                                         ' rounded to one decimal, then the max unrounded. X 1000
                                         ' to 5000 gives a step of 500: 1000,1500,...,4500,5000.
-                                        XDigit = (XMax(TypeIydx) - XMin(TypeIydx)) / 8  'In Theory = 16
+                                        XDigit = (XMax(PageIndex) - XMin(PageIndex)) / 8 'In Theory = 16
                                         XTick = 1
                                         ParsedLine = "    040350 XLabels          ="
-                                        ParsedLine += XMin(TypeIydx) & ","              'From 16 To 32            
+                                        ParsedLine += XMin(PageIndex) & ","             'From 16 To 32            
                                         Do Until XTick = 8                              'Write The Values Until Its Almost Max
-                                            ParsedLine += Math.Round(XDigit * XTick + XMin(TypeIydx), 1) & ","  '32+(16*1)=48, 32+(16*2)=64
+                                            ParsedLine += Math.Round(XDigit * XTick + XMin(PageIndex), 1) & "," '32+(16*1)=48, 32+(16*2)=64
                                             XTick = XTick + 1
                                         Loop
-                                        ParsedLine &= XMax(TypeIydx)                    'Write The Max Value So It Dont Blank Out Any Cells
+                                        ParsedLine &= XMax(PageIndex)                   'Write The Max Value So It Dont Blank Out Any Cells
                                     ElseIf ParsedLine.Contains("040360 YLabels") = True Then    'Adjust For The Update Y Axis Config Data
                                         Dim YDigit As Double
                                         Dim YTick As Integer
                                         ' Seventeen Y labels with a step of one sixteenth of the
                                         ' span: Y 0 to 160 gives 0,10,20,...,150,160.
-                                        YDigit = (YMax(TypeIydx) - YMin(TypeIydx)) / 16     'In Theory = 16
+                                        YDigit = (YMax(PageIndex) - YMin(PageIndex)) / 16   'In Theory = 16
                                         YTick = 1
                                         ParsedLine = "    040360 YLabels          ="
-                                        ParsedLine += YMin(TypeIydx) & ","                  'From 16 To 32            
+                                        ParsedLine += YMin(PageIndex) & ","                 'From 16 To 32            
                                         Do Until YTick = 16                              'Write The Values Until Its Almost Max
-                                            ParsedLine += Math.Round(YDigit * YTick + YMin(TypeIydx), 1) & ","  '32+(16*1)=48, 32+(16*2)=64
+                                            ParsedLine += Math.Round(YDigit * YTick + YMin(PageIndex), 1) & "," '32+(16*1)=48, 32+(16*2)=64
                                             YTick = YTick + 1
                                         Loop
-                                        ParsedLine &= YMax(TypeIydx)                    'Write The Max Value So It Dont Blank Out Any Cells
+                                        ParsedLine &= YMax(PageIndex)                   'Write The Max Value So It Dont Blank Out Any Cells
                                     End If
                                     XDFOutput += ParsedLine & vbNewLine
                                 Loop
@@ -1226,17 +1226,17 @@ Public Class frmFlexLookup
                                 ' sets its flag, and any closing tag clears both.
                                 Dim IsXAxisMinMaxEntry As Boolean = False   'Help Us To Load The Correct Min Max From The Cal
                                 Dim IsYAxisMinMaxEntry As Boolean = False   'Help Us To Load The Correct Min Max From The Cal
-                                XDigit = (XMax(TypeIydx) - XMin(TypeIydx)) / 8  'In Theory = 16
-                                YDigit = (YMax(TypeIydx) - YMin(TypeIydx)) / 16     'In Theory = 16
+                                XDigit = (XMax(PageIndex) - XMin(PageIndex)) / 8 'In Theory = 16
+                                YDigit = (YMax(PageIndex) - YMin(PageIndex)) / 16   'In Theory = 16
                                 ' Same end-of-stream rule as the V4 loop, ending at </XDFTABLE>.
                                 Do Until ParsedLine.Contains("</XDFTABLE>") = True
                                     ParsedLine = reader.ReadLine()                  'Always Read A Line
-                                    If RegulateIydx Mod 10 <> 0 Then                'Loop Version Of The Iydx
-                                        ProgressBar1.Value = RegulateIydx / 10      'Update The Progress Bar With The Change In Lines
+                                    If LineIndex Mod 10 <> 0 Then                   'Loop Version Of The LineIndex
+                                        ProgressBar1.Value = LineIndex / 10         'Update The Progress Bar With The Change In Lines
                                     End If
-                                    RegulateIydx = RegulateIydx + 1                 'Add 1 To Iydx Each Loop
-                                    If RegulateIydx > 500 Then                      'Change Back To A Managable Value
-                                        RegulateIydx = 0
+                                    LineIndex = LineIndex + 1                       'Add 1 To LineIndex Each Loop
+                                    If LineIndex > 500 Then                         'Change Back To A Managable Value
+                                        LineIndex = 0
                                     End If
                                     If ParsedLine.Contains("<XDFAXIS id=" & ControlChars.Quote & "x" & ControlChars.Quote) = True Then  'Data In XAxis
                                         IsXAxisMinMaxEntry = True
@@ -1247,84 +1247,84 @@ Public Class frmFlexLookup
                                         IsYAxisMinMaxEntry = False              'No Longer In YAxis
                                     ElseIf ParsedLine.Contains("<units>") = True Then   'Change The Units
                                         If IsXAxisMinMaxEntry = True Then                       'XAxis Units
-                                            ParsedLine = "      <units>" & XUnits(TypeIydx) & "</units>"
+                                            ParsedLine = "      <units>" & XUnits(PageIndex) & "</units>"
                                         ElseIf IsYAxisMinMaxEntry = True Then                   'YAxis Units
-                                            ParsedLine = "      <units>" & YUnits(TypeIydx) & "</units>"
+                                            ParsedLine = "      <units>" & YUnits(PageIndex) & "</units>"
                                         End If
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "0" & ControlChars.Quote) = True Then     'Enter The ZeroEntry
                                         If IsXAxisMinMaxEntry = True Then
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "0" & ControlChars.Quote & " value=" & ControlChars.Quote & XMin(TypeIydx) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "0" & ControlChars.Quote & " value=" & ControlChars.Quote & XMin(PageIndex) & ControlChars.Quote & "/>"
                                         Else
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "0" & ControlChars.Quote & " value=" & ControlChars.Quote & YMin(TypeIydx) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "0" & ControlChars.Quote & " value=" & ControlChars.Quote & YMin(PageIndex) & ControlChars.Quote & "/>"
                                         End If
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "1" & ControlChars.Quote) = True Then     'Enter ValueEntry - 1
                                         If IsXAxisMinMaxEntry = True Then       'XAxis Section
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "1" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(XDigit * 1 + XMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "1" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(XDigit * 1 + XMin(PageIndex), 1) & ControlChars.Quote & "/>"
                                         Else                                    'YAxis Section
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "1" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 1 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "1" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 1 + YMin(PageIndex), 1) & ControlChars.Quote & "/>"
                                         End If
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "2" & ControlChars.Quote) = True Then     'Enter ValueEntry - 2
                                         If IsXAxisMinMaxEntry = True Then
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "2" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(XDigit * 2 + XMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "2" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(XDigit * 2 + XMin(PageIndex), 1) & ControlChars.Quote & "/>"
                                         Else
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "2" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 2 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "2" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 2 + YMin(PageIndex), 1) & ControlChars.Quote & "/>"
                                         End If
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "3" & ControlChars.Quote) = True Then     'Enter ValueEntry - 3 
                                         If IsXAxisMinMaxEntry = True Then
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "3" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(XDigit * 3 + XMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "3" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(XDigit * 3 + XMin(PageIndex), 1) & ControlChars.Quote & "/>"
                                         Else
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "3" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 3 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "3" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 3 + YMin(PageIndex), 1) & ControlChars.Quote & "/>"
                                         End If
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "4" & ControlChars.Quote) = True Then     'Enter ValueEntry - 4
                                         If IsXAxisMinMaxEntry = True Then
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "4" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(XDigit * 4 + XMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "4" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(XDigit * 4 + XMin(PageIndex), 1) & ControlChars.Quote & "/>"
                                         Else
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "4" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 4 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "4" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 4 + YMin(PageIndex), 1) & ControlChars.Quote & "/>"
                                         End If
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "5" & ControlChars.Quote) = True Then     'Enter ValueEntry - 5
                                         If IsXAxisMinMaxEntry = True Then
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "5" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(XDigit * 5 + XMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "5" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(XDigit * 5 + XMin(PageIndex), 1) & ControlChars.Quote & "/>"
                                         Else
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "5" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 5 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "5" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 5 + YMin(PageIndex), 1) & ControlChars.Quote & "/>"
                                         End If
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "6" & ControlChars.Quote) = True Then     'Enter ValueEntry - 6
                                         If IsXAxisMinMaxEntry = True Then
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "6" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(XDigit * 6 + XMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "6" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(XDigit * 6 + XMin(PageIndex), 1) & ControlChars.Quote & "/>"
                                         Else
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "6" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 6 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "6" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 6 + YMin(PageIndex), 1) & ControlChars.Quote & "/>"
                                         End If
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "7" & ControlChars.Quote) = True Then     'Enter ValueEntry - 7
                                         If IsXAxisMinMaxEntry = True Then
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "7" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(XDigit * 7 + XMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "7" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(XDigit * 7 + XMin(PageIndex), 1) & ControlChars.Quote & "/>"
                                         Else
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "7" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 7 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "7" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 7 + YMin(PageIndex), 1) & ControlChars.Quote & "/>"
                                         End If
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "8" & ControlChars.Quote) = True Then     'Enter MaxEntry For  XAxis, ValueEntry - 8 For YAxis
                                         ' Index 8 is the last X label, so X gets its max here
                                         ' while Y continues with step 8.
                                         If IsXAxisMinMaxEntry = True Then
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "8" & ControlChars.Quote & " value=" & ControlChars.Quote & XMax(TypeIydx) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "8" & ControlChars.Quote & " value=" & ControlChars.Quote & XMax(PageIndex) & ControlChars.Quote & "/>"
                                         Else
-                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "8" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 8 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                            ParsedLine = "      <LABEL index=" & ControlChars.Quote & "8" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 8 + YMin(PageIndex), 1) & ControlChars.Quote & "/>"
                                         End If
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "9" & ControlChars.Quote) = True Then     'Enter ValueEntry - 9
-                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "9" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 9 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "9" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 9 + YMin(PageIndex), 1) & ControlChars.Quote & "/>"
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "10" & ControlChars.Quote) = True Then     'Enter ValueEntry - 10
-                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "10" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 10 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "10" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 10 + YMin(PageIndex), 1) & ControlChars.Quote & "/>"
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "11" & ControlChars.Quote) = True Then     'Enter ValueEntry - 11
-                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "11" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 11 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "11" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 11 + YMin(PageIndex), 1) & ControlChars.Quote & "/>"
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "12" & ControlChars.Quote) = True Then     'Enter ValueEntry - 12
-                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "12" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 12 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "12" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 12 + YMin(PageIndex), 1) & ControlChars.Quote & "/>"
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "13" & ControlChars.Quote) = True Then     'Enter ValueEntry - 13
-                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "13" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 13 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "13" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 13 + YMin(PageIndex), 1) & ControlChars.Quote & "/>"
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "14" & ControlChars.Quote) = True Then     'Enter ValueEntry - 14
-                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "14" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 14 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "14" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 14 + YMin(PageIndex), 1) & ControlChars.Quote & "/>"
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "15" & ControlChars.Quote) = True Then     'Enter ValueEntry - 15
-                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "15" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 15 + YMin(TypeIydx), 1) & ControlChars.Quote & "/>"
+                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "15" & ControlChars.Quote & " value=" & ControlChars.Quote & Math.Round(YDigit * 15 + YMin(PageIndex), 1) & ControlChars.Quote & "/>"
                                     ElseIf ParsedLine.Contains("<LABEL index=" & ControlChars.Quote & "16" & ControlChars.Quote) = True Then     'Enter ValueEntry - 16
                                         ' The last Y label takes the max unrounded so the top cell
                                         ' keeps the exact value.
-                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "16" & ControlChars.Quote & " value=" & ControlChars.Quote & YMax(TypeIydx) & ControlChars.Quote & "/>"
+                                        ParsedLine = "      <LABEL index=" & ControlChars.Quote & "16" & ControlChars.Quote & " value=" & ControlChars.Quote & YMax(PageIndex) & ControlChars.Quote & "/>"
                                     End If
                                     XDFOutput += ParsedLine & vbNewLine
                                 Loop
