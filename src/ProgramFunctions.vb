@@ -1178,10 +1178,10 @@ Module ProgramFunctions
 
     Function IdentifyUsingTech1Cal()
         Dim MD5 As String
-        ' The byte count comes from the frame itself: RxFrame(1) minus &H55, less one. For
-        ' example, RxFrame(1) = &H95 gives &H40 - 1 = 63 bytes hashed from offset 3. If RxFrame(1)
-        ' is below &H55 the difference is negative and CByte throws OverflowException.
-        MD5 = MD5CalcBuffer(RxFrame, 3, CByte(RxFrame(1) - &H55) - 1)
+        ' The byte count comes from the frame itself: RxFrame(1) minus ByteNumAdd (&H55), less
+        ' one. For example, RxFrame(1) = &H95 gives &H40 - 1 = 63 bytes hashed from offset 3. If
+        ' RxFrame(1) is below ByteNumAdd the Byte subtraction throws OverflowException.
+        MD5 = MD5CalcBuffer(RxFrame, 3, RxFrame(1) - ByteNumAdd - 1)
         Select Case MD5
             Case "4c5324b3fc0c0cd3e99da62af4132775"
                 Dim VRButtons As DialogResult
@@ -1835,7 +1835,7 @@ Module ProgramFunctions
         ' Prints bytes up to the length taken from RxFrame(1) plus the three bytes before the
         ' data, and never more than 130 entries. For example, RxFrame(1) = &H58 prints 6 bytes.
         ' Hex() does not pad, so a byte below &H10 prints as one digit.
-        Do Until DebugIndex = CByte(RxFrame(1) - &H55) + 3 Or DebugIndex = 130
+        Do Until DebugIndex = RxFrame(1) - ByteNumAdd + 3 Or DebugIndex = 130
             DebugString = DebugString & Hex(RxFrame(DebugIndex)) & ", "
             DebugIndex = DebugIndex + 1
         Loop

@@ -86,12 +86,12 @@ Public Class frmALDLLogger
                 TxFrame(1) = &H5D 'Scanner Command Mode (SCM)
                 TxFrame(2) = &H21 'Write
                 Dim RTC As Integer = Val(txtYear.Text)
-                ' On a little-endian machine Temp(1) is the high byte and Temp(0) the low, so the year
-                ' goes out high first, as it is read; 2000 sends 7 then 208. Years above 65535 lose
-                ' their upper bytes.
-                Dim Temp As Byte() = BitConverter.GetBytes(RTC)
-                TxFrame(3) = Temp(1)
-                TxFrame(4) = Temp(0)
+                ' On a little-endian machine YearBytes(1) is the high byte and YearBytes(0) the low,
+                ' so the year goes out high first, as it is read; 2000 sends 7 then 208. Years above
+                ' 65535 lose their upper bytes.
+                Dim YearBytes As Byte() = BitConverter.GetBytes(RTC)
+                TxFrame(3) = YearBytes(1)
+                TxFrame(4) = YearBytes(0)
                 ' Each field must convert to a whole number from 0 to 255 to fit one byte.
                 TxFrame(5) = txtMonth.Text
                 TxFrame(6) = txtDay.Text
@@ -112,7 +112,7 @@ Public Class frmALDLLogger
                 If RxFrameReady = True Then 'If we get an answer
                     If (RxFrame(0) = Convert.ToInt32(My.Settings.DeviceID, 16) And RxFrame(2) = &H21) Then 'Make Sure The Command Byte is right
                         DetailsBoxUpdate("Green", "Success!")
-                        MsgBox("Success!", MsgBoxStyle.OkOnly + 64, "Write Config")
+                        MsgBox("Success!", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Write Config")
                         GoodResponse = True
                     Else
                         If DebugEnabled Then PrintDebug()

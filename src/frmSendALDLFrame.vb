@@ -94,8 +94,8 @@ Public Class frmSendALDLFrame
 
 
             'PCM tx frame info limit. ALDL framesize is increased by 3 to give true frame size
-            If TxFrame(1) < 85 Then
-                ' 85 is 0x55, the smallest length byte, which gives a 3-byte frame.
+            If TxFrame(1) < ByteNumAdd Then
+                ' ByteNumAdd (0x55) is the smallest length byte, which gives a 3-byte frame.
                 MsgBox("Check number of bytes, it must be 0x55 or greater", MsgBoxStyle.OkCancel, "Error")
             Else
                 'If Checked then automatically calculate the CheckSum otherwise take it as having been input with the frame already
@@ -112,7 +112,7 @@ Public Class frmSendALDLFrame
                     ReturnString = "Tx'd Frame = "
                     ' Total bytes = length byte - 0x55 + 3. For example, 0x58 gives 6, which
                     ' matches the 6-byte canned frame that starts 0x40, 0x58.
-                    FrameSize = TxFrame(1) - &H55 + 3
+                    FrameSize = TxFrame(1) - ByteNumAdd + 3
                     Do Until ct = FrameSize
                         ReturnString = ReturnString & Hex(TxFrame(ct)) & ", "
                         ct = ct + 1
@@ -150,7 +150,7 @@ Public Class frmSendALDLFrame
                             ReturnString = "Rx'd Frame = "
                             ' The count is capped at 130 so a bad length byte cannot run far past
                             ' the frame. For example, 0xFF would give 173 bytes.
-                            Do Until ct = RxFrame(1) - &H55 + 3 Or ct = 130
+                            Do Until ct = RxFrame(1) - ByteNumAdd + 3 Or ct = 130
                                 ReturnString = ReturnString & Hex(RxFrame(ct)) & ", "
                                 ct = ct + 1
                             Loop
@@ -275,7 +275,7 @@ Public Class frmSendALDLFrame
 
             If RxFrameReady Then
                 ct = 0
-                FrameSize = RxFrame(1) - &H55 + 3
+                FrameSize = RxFrame(1) - ByteNumAdd + 3
                 ReturnString = "Rx'd Frame = "
                 Do Until ct = FrameSize
                     ReturnString = ReturnString & Hex(RxFrame(ct)) & ", "
