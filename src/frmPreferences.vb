@@ -41,10 +41,8 @@ Public Class frmPreferences
         ' Items are appended without clearing, so calling PopulateOptions a second time lists
         ' every entry twice.
         Dim count As Integer = 0                                'Count = 0
-        Dim writestringecm As String
         While count < stringArray.Length
-            writestringecm = stringArray(count)
-            cbbECMComPort.Items.Add(writestringecm) 'Write the combobox with the various com port values
+            cbbECMComPort.Items.Add(stringArray(count)) 'Write the combobox with the various com port values
             count = count + 1
         End While
         ' If the saved port is not among the ports present now, FindStringExact returns -1 and

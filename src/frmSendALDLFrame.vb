@@ -333,12 +333,8 @@ Public Class frmSendALDLFrame
         End Select
         '---------------------------------------
 
-        Dim d As DateTime
-
-        d = DateTime.Now
-
         ' SelectionColor must be set before AppendText so the new line takes that colour.
-        rtbDetails.AppendText(d.ToString("HH:mm:ss.fff") & "     " & Message & vbCrLf)
+        rtbDetails.AppendText(DateTime.Now.ToString("HH:mm:ss.fff") & "     " & Message & vbCrLf)
 
     End Sub
 
