@@ -1108,7 +1108,7 @@ Public Class frmFlexLookup
                     ' LineIndex wraps after 500 and is divided by 10, so Value never exceeds
                     ' this maximum of 50. A larger Value would throw.
                     ProgressBar1.Maximum = (50)                         'Current Coded Pindump/MAPus File Will Have This Many Entries
-                    Dim LineIndex As Integer = 0                        'Loop Version Of The LineIndex
+                    Dim LineIndex As Integer = 0                        'Lines Read So Far
                     ProgressBar1.Value = LineIndex
                     While Not reader.EndOfStream                        'Start Reading Through The Lines
                         ParsedLine = reader.ReadLine()                  'Always Read A Line
@@ -1176,7 +1176,7 @@ Public Class frmFlexLookup
                                 ' Catch reports the error.
                                 Do Until ParsedLine.Contains("%%END%%") = True
                                     ParsedLine = reader.ReadLine()                  'Always Read A Line
-                                    If LineIndex Mod 10 <> 0 Then                   'Loop Version Of The LineIndex
+                                    If LineIndex Mod 10 <> 0 Then                   'Lines Read So Far
                                         ProgressBar1.Value = LineIndex / 10         'Update The Progress Bar With The Change In Lines
                                     End If
                                     LineIndex = LineIndex + 1                       'Add 1 To LineIndex Each Loop
@@ -1231,7 +1231,7 @@ Public Class frmFlexLookup
                                 ' Same end-of-stream rule as the V4 loop, ending at </XDFTABLE>.
                                 Do Until ParsedLine.Contains("</XDFTABLE>") = True
                                     ParsedLine = reader.ReadLine()                  'Always Read A Line
-                                    If LineIndex Mod 10 <> 0 Then                   'Loop Version Of The LineIndex
+                                    If LineIndex Mod 10 <> 0 Then                   'Lines Read So Far
                                         ProgressBar1.Value = LineIndex / 10         'Update The Progress Bar With The Change In Lines
                                     End If
                                     LineIndex = LineIndex + 1                       'Add 1 To LineIndex Each Loop
